@@ -1,5 +1,5 @@
 Imports dllCommon_cj
-Imports dllEvrerel_cj
+Imports dllLihe_cj
 
 Public Class forCheckUpdate
 

@@ -11,7 +11,7 @@ Public Class forDeleteFile
 
     Private za_DelRqsj() As String = Nothing                ' 删除的日期时间备份
 
-    Private zo_forFileMana As forFileMana_
+    Private zo_forFileMana As forFileManager
 
     '-------------------------------------------------------------
     ' 功能：窗体初始化
@@ -24,7 +24,7 @@ Public Class forDeleteFile
         zo_forFileMana = My.Forms.forFileManager
     End Sub
 
-    Public Sub New(ByVal oforFileMana As forFileMana_)
+    Public Sub New(ByVal oforFileMana As forFileManager)
 
         ' 该调用是 Windows 窗体设计器所必需的。
         InitializeComponent()

@@ -11,7 +11,7 @@ Public Class forFilesOu2
     Dim zt_TimeNow As Date = Now
 
 
-    Public Sub New(ByVal oforFileMana As forFileMana_, ByVal oWj1dView As DataView, _
+    Public Sub New(ByVal oforFileMana As forFileManager, ByVal oWj1dView As DataView, _
                          ByVal nRowIndex As Integer, ByVal cYbTmpPath As String, ByVal aZdmc As String())
         InitializeComponent()
         zo_Wj8RowV = oforFileMana.Wj8RowV

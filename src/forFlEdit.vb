@@ -1,6 +1,6 @@
 Imports dllCommon_cj
-Imports dllEvrerel_cj
-Imports dllEvrerel_cj2
+Imports dllLihe_cj
+Imports dllLihe_cj2
 Public Class forFlEdit
 
     Inherits dllEvrerel_cj2.for_Mod1

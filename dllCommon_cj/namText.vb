@@ -1,0 +1,2 @@
+Public Module namText
+End Module

@@ -1,0 +1,2 @@
+Public Module modUIFace
+End Module
