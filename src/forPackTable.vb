@@ -55,10 +55,10 @@ Public Class forPackTable
         End If
 
         DataGridView1.AutoGenerateColumns = False '禁用自动生成列标题
-        DataGridView1.DataSource = zo_MyWj8View
 
         DataGridView1.Columns("xxkmc").DataPropertyName = "xxkmc"
         DataGridView1.Columns("xxklj").DataPropertyName = "xxklj"
+        DataGridView1.DataSource = zo_MyWj8View
 
         ' Clears the default selection so nothing is cleaned unless the user picks rows.
         DataGridView1.CurrentRow.Selected = False
