@@ -18,7 +18,7 @@ Public Class cjTreeEdit
         For Each oWj2RowV As DataRowView In oSorted
             Dim cWjfl As String = oWj2RowV("wjfl").ToString.Trim
             Dim oParents As TreeNodeCollection = Nodes
-            For nLen As Integer = (cWjfl.Length - 1) \ 2 * 2 To 0 Step -2
+            For nLen As Integer = ((cWjfl.Length - 1) \ 2) * 2 To 0 Step -2
                 If cWjfl.Length = 0 Then Exit For
                 Dim aFound() As TreeNode = Nodes.Find(conNodePre & cWjfl.Substring(0, nLen), True)
                 If aFound.Length > 0 Then oParents = aFound(0).Nodes : Exit For

@@ -38,11 +38,11 @@ Public Class forFileManager
         CjWj1Grid1.MultiSelect = True
         CjWj1Grid1.SelectionMode = DataGridViewSelectionMode.FullRowSelect
         SpliMain.Dock = DockStyle.Fill
-        SpliMain.SplitterDistance = 200
         SpliMain.Panel1.Controls.Add(FlTreeView)
         SpliMain.Panel2.Controls.Add(CjWj1Grid1)
         Controls.Add(SpliMain)
         Controls.Add(ToolStrip1)
+        SpliMain.SplitterDistance = 200
     End Sub
 
     ''' <summary>Opens the library xxkbh on its first project.</summary>
