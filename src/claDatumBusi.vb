@@ -196,20 +196,64 @@ Public Class claDatumBusi
         Throw New NotImplementedException()
     End Function
 
-    ''' <summary>Stores a template file in the library database.</summary>
+    ''' <summary>Runs the statement on the library with its values as the parameters @p0, @p1, …</summary>
+    Private Shared Function z_ChangeXxk(ByVal oWj8RowV As DataRowView, ByVal cSql As String, ByVal ParamArray aValues() As Object) As Integer
+        If CInt(oWj8RowV("DaType_n")) = 0 Then
+            Using oConn As New SqlConnection(oWj8RowV("sqllj").ToString), oCmd As New SqlCommand(cSql, oConn)
+                For n As Integer = 0 To aValues.Length - 1
+                    oCmd.Parameters.AddWithValue("@p" & n, aValues(n))
+                Next
+                oConn.Open()
+                Return oCmd.ExecuteNonQuery()
+            End Using
+        End If
+        Using oConn As New SqlCeConnection(XxkConnStr(oWj8RowV)), oCmd As New SqlCeCommand(cSql, oConn)
+            For n As Integer = 0 To aValues.Length - 1
+                oCmd.Parameters.AddWithValue("@p" & n, aValues(n))
+            Next
+            oConn.Open()
+            Return oCmd.ExecuteNonQuery()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Stores a template file in the library database (table ybwj) in place of the one kept under
+    ''' that name: "" when done or when there is no such file, else the error.
+    ''' </summary>
     Public Shared Function YbwjUpLoad(ByVal oWj8RowV As DataRowView, ByVal cBmc As String, ByVal cYbName As String, _
                                       ByVal cFile As String, ByVal tTime As Date) As String
-        Throw New NotImplementedException()
+        If Not IO.File.Exists(cFile) Then Return ""
+        Try
+            Dim aBytes() As Byte = IO.File.ReadAllBytes(cFile)
+            YbwjDelete(oWj8RowV, cBmc, cYbName)
+            z_ChangeXxk(oWj8RowV, "Insert Into ybwj (bmc, ybname, ybfile, ybtime) Values (@p0, @p1, @p2, @p3)", cBmc, cYbName, aBytes, tTime)
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
     End Function
 
-    ''' <summary>Writes a stored template file to the file.</summary>
+    ''' <summary>Writes a stored template file to the file: "" when done, else why not.</summary>
     Public Shared Function YbwjDownLoad(ByVal oWj8RowV As DataRowView, ByVal cBmc As String, ByVal cYbName As String, _
                                         ByVal cFile As String) As String
-        Throw New NotImplementedException()
+        Try
+            Dim oTable As DataTable = GetXxkTable(oWj8RowV, "ybwj", "Select ybfile From ybwj Where bmc = @p0 AND ybname = @p1", cBmc, cYbName)
+            If oTable.Rows.Count = 0 OrElse IsDBNull(oTable.Rows(0)("ybfile")) Then Return "没有保存的样板文件：" & cYbName
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(cFile))
+            IO.File.WriteAllBytes(cFile, oTable.Rows(0)("ybfile"))
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
     End Function
 
-    ''' <summary>Removes a stored template file.</summary>
+    ''' <summary>Removes a stored template file: "" when done, else the error.</summary>
     Public Shared Function YbwjDelete(ByVal oWj8RowV As DataRowView, ByVal cBmc As String, ByVal cYbName As String) As String
-        Throw New NotImplementedException()
+        Try
+            z_ChangeXxk(oWj8RowV, "Delete From ybwj Where bmc = @p0 AND ybname = @p1", cBmc, cYbName)
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
     End Function
 End Class
