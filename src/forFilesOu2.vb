@@ -90,8 +90,8 @@ Public Class forFilesOu2
         AddHandler oBind.PositionChanged, AddressOf BindingManagerBase_PositionChanged
 
         DataGridView1.AutoGenerateColumns = False
-        DataGridView1.DataSource = zo_Wj1dView
         DataGridView1.Columns("ybmc").DataPropertyName = "ybmc"
+        DataGridView1.DataSource = zo_Wj1dView
         TexWjmc.DataBindings.Add("text", zo_Wj1dView, "ybmc")
 
         If zo_Wj1dView.Count > 0 Then
