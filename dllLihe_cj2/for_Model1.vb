@@ -27,6 +27,7 @@ Public Class for_Model1
         butCancel.Text = "取消"
         butCancel.Name = "butCancel"
         butCancel.Size = New Size(75, 25)
+        butCancel.DialogResult = DialogResult.Cancel
         Controls.Add(cjLine1)
         Controls.Add(butConfirm)
         Controls.Add(butCancel)
