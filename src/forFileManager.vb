@@ -73,14 +73,13 @@ Public Class forFileManager
         oStrip.zc_bmc = cBmc
         oStrip.zc_xmmc = wj5RowV("xmmc").ToString.Trim
         wj2View = New DataView(claDatumBusi.GetXxkTable(Wj8RowV, "wj2", "Select * From wj2 Where bmc = @p0", cBmc))
+        ' Filling the tree may select a node of its own, so the current category is kept aside.
+        Dim cWjfl As String = zc_Wjfl
         FlTreeView.z_New(wj2View, claPubuni2.nFlExpand, 0)
         wj1View = New DataView(claDatumBusi.GetXxkTable(Wj8RowV, "wj1_" & cBmc, "Select * From wj1_" & cBmc))
-        Dim aFound() As TreeNode = FlTreeView.Nodes.Find(cjTreeEdit.conNodePre & zc_Wjfl, True)
-        If aFound.Length > 0 Then
-            FlTreeView.SelectedNode = aFound(0)
-        Else
-            zc_Wjfl = ""
-        End If
+        Dim aFound() As TreeNode = FlTreeView.Nodes.Find(cjTreeEdit.conNodePre & cWjfl, True)
+        zc_Wjfl = If(aFound.Length > 0, cWjfl, "")
+        FlTreeView.SelectedNode = If(aFound.Length > 0, aFound(0), Nothing)
         z_FrashData()
     End Sub
 
@@ -112,7 +111,6 @@ Public Class forFileManager
     Private Sub butDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butDelete.Click
         Dim oForDelete As New forDeleteFile(Me)
         oForDelete.ShowDialog(Me)
-        z_LoadXm()
     End Sub
 
     Private Sub butFlEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butFlEdit.Click

@@ -5,7 +5,8 @@ Public Module modDeleteFile
     ''' <summary>
     ''' Deletes the selected records: 0 for good with their attachments (in the bookmark folder 998
     ''' the bookmarks' sources), 1 into the wastebasket, 2 only the bookmarks (folder 998). A bookmark
-    ''' whose source cannot be reached is refused and counted in nNotDel. "" when done, else the error.
+    ''' whose source cannot be reached is refused and counted in nNotDel. The file manager shows the
+    ''' records as they now are. "" when done, else the error.
     ''' </summary>
     Public Function z_DeleteFile(ByVal oFileManager As forFileManager, ByVal oSeleView As DataView, ByVal oLabel As Label, _
                                  ByVal nDeleType As Integer, ByRef nNotDel As Integer) As String
@@ -27,6 +28,7 @@ Public Module modDeleteFile
                     z_DeleteRecord(oWj8RowV, cBmc, cRqsj)
                 End If
             Next
+            oFileManager.z_LoadXm()
         Catch ex As Exception
             Return ex.Message
         Finally
