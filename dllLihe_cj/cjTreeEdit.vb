@@ -17,8 +17,10 @@ Public Class cjTreeEdit
         Dim oSorted As New DataView(oWj2View.Table, oWj2View.RowFilter, "flsx", oWj2View.RowStateFilter)
         For Each oWj2RowV As DataRowView In oSorted
             Dim cWjfl As String = oWj2RowV("wjfl").ToString.Trim
+            ' One node a code: a row that forFlEdit marked deleted (its wjfl cleared) shows none.
+            If Nodes.Find(conNodePre & cWjfl, True).Length > 0 Then Continue For
             Dim oParents As TreeNodeCollection = Nodes
-            For nLen As Integer = (cWjfl.Length - 1) \ 2 * 2 To 0 Step -2
+            For nLen As Integer = ((cWjfl.Length - 1) \ 2) * 2 To 0 Step -2
                 If cWjfl.Length = 0 Then Exit For
                 Dim aFound() As TreeNode = Nodes.Find(conNodePre & cWjfl.Substring(0, nLen), True)
                 If aFound.Length > 0 Then oParents = aFound(0).Nodes : Exit For
@@ -59,8 +61,9 @@ Public Class cjTreeMult
     ''' </summary>
     Public Overloads Sub z_New(ByVal oWj2View As DataView, ByVal nExpand As Integer, ByVal cWjfl_jh As String, ByVal nFlag As Integer)
         z_New(oWj2View, nExpand, nFlag)
-        If cWjfl_jh Is Nothing Then Return
-        For Each cWjfl As String In cWjfl_jh.Split(","c)
+        Dim aWjfl() As String = dllCommon_cj.namArrays.StrToArr(cWjfl_jh, False)
+        If aWjfl Is Nothing Then Return
+        For Each cWjfl As String In aWjfl
             Dim aFound() As TreeNode = Nodes.Find(conNodePre & cWjfl.Trim, True)
             If aFound.Length > 0 Then aFound(0).Checked = True
         Next

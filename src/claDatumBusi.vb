@@ -193,7 +193,17 @@ Public Class claDatumBusi
 
     ''' <summary>Copies the project's categories to the library's other projects: "" or the error.</summary>
     Public Shared Function CopyFltoAllXm(ByVal oWj8RowV As DataRowView, ByVal cBmc As String) As String
-        Throw New NotImplementedException()
+        ' The bookmark folder 998 is no data table and keeps its own; so does 403 in a ChChWj library.
+        Dim cTargets As String = "bmc In (Select bmc From wj5 Where bmc Not In ('998'" & _
+            If(CInt(oWj8RowV("XxkPurpose_i")) = Enums.XxkPurpose.ChChWj, ",'403'", "") & "))"
+        Try
+            z_Execute(oWj8RowV, New String() {"Delete From wj2 Where bmc <> ? And " & cTargets, _
+                "Insert Into wj2 (bmc, wjfl, flsm, flsx, bkey) Select wj5.bmc, wj2.wjfl, wj2.flsm, wj2.flsx, wj2.bkey" & _
+                " From wj5, wj2 Where wj2.bmc = ? And wj5.bmc <> wj2.bmc And wj5." & cTargets}, cBmc)
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
     End Function
 
     ''' <summary>Stores a template file in the library database.</summary>

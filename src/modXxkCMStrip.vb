@@ -40,6 +40,9 @@ Public Module modXxkCMStripAcce
     ''' category is checked against them.
     ''' </summary>
     Public Sub FrashFlCMStrip(ByVal bAll As Boolean, ByVal cBmc As String, ByVal oStrip As claXmFlCMStrip)
-        Throw New NotImplementedException()
+        If oStrip.zc_wjfl = "" OrElse (Not bAll AndAlso oStrip.zc_bmc <> cBmc) Then Return
+        Dim oWj8RowV As DataRowView = claDatumBusi.GetWj8RowV(shaWJ8_v, oStrip.zn_xxkbh)
+        If claDatumBusi.GetXxkTable(oWj8RowV, "wj2", "Select wjfl From wj2 Where bmc = @p0 And wjfl = @p1", _
+                                    oStrip.zc_bmc, oStrip.zc_wjfl).Rows.Count = 0 Then oStrip.zc_wjfl = ""
     End Sub
 End Module
