@@ -23,7 +23,6 @@ Public Class forTxtEdit
         SpliForm.Panel1.Controls.Add(TexStrEdit)
         ClientSize = New Size(420, 460)
         SpliForm.SplitterDistance = 410
-        SpliBottom.SplitterDistance = 240
         zc_Original = cText
     End Sub
 

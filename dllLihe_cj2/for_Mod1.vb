@@ -37,6 +37,9 @@ Public Class for_Mod1
         butCancel.Size = New Size(75, 25)
         butCancel.Location = New Point(90, 10)
         butCancel.Anchor = AnchorStyles.Top Or AnchorStyles.Right
+        ' The button bar starts wide enough for both buttons, which keep to its right edge.
+        SpliBottom.Size = New Size(260, 46)
+        SpliBottom.SplitterDistance = 78
         SpliBottom.Panel2.Controls.Add(butConfirm)
         SpliBottom.Panel2.Controls.Add(butCancel)
         SpliForm.Panel2.Controls.Add(SpliBottom)

@@ -24,7 +24,6 @@ Public Class forSortNum
         Text = "排序"
         ClientSize = New Size(280, 130)
         SpliForm.SplitterDistance = 80
-        SpliBottom.SplitterDistance = 90
     End Sub
 
     Private Sub butConfirm_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butConfirm.Click
