@@ -141,71 +141,6 @@ Public Class claDatumBusi
         Return Nothing
     End Function
 
-    ''' <summary>Runs the statements on the library; each statement's "?" takes the value.</summary>
-    Private Shared Function z_Execute(ByVal oWj8RowV As DataRowView, ByVal aSqls() As String, ByVal oValue As Object) As Integer
-        Dim nCount As Integer = 0
-        If CInt(oWj8RowV("DaType_n")) = 0 Then
-            Using oConn As New SqlConnection(oWj8RowV("sqllj").ToString)
-                oConn.Open()
-                For Each cSql As String In aSqls
-                    If cSql Is Nothing OrElse cSql = "" Then Continue For
-                    Using oCmd As New SqlCommand(cSql.Replace("?", "@p0"), oConn)
-                        If cSql.Contains("?") Then oCmd.Parameters.AddWithValue("@p0", oValue)
-                        nCount += oCmd.ExecuteNonQuery()
-                    End Using
-                Next
-            End Using
-        Else
-            Using oConn As New SqlCeConnection(XxkConnStr(oWj8RowV))
-                oConn.Open()
-                For Each cSql As String In aSqls
-                    If cSql Is Nothing OrElse cSql = "" Then Continue For
-                    Using oCmd As New SqlCeCommand(cSql.Replace("?", "@p0"), oConn)
-                        If cSql.Contains("?") Then oCmd.Parameters.AddWithValue("@p0", oValue)
-                        nCount += oCmd.ExecuteNonQuery()
-                    End Using
-                Next
-            End Using
-        End If
-        Return nCount
-    End Function
-
-    ''' <summary>Runs the statement on the library: the rows it changed.</summary>
-    Public Shared Function ChangeTable(ByVal oWj8RowV As DataRowView, ByVal cSql As String) As Integer
-        Return z_Execute(oWj8RowV, New String() {cSql}, Nothing)
-    End Function
-
-    ''' <summary>Runs the statement on the library with the value for its "?".</summary>
-    Public Shared Function ChangeTable(ByVal oWj8RowV As DataRowView, ByVal cSql As String, ByVal oValue As Object) As Integer
-        Return z_Execute(oWj8RowV, New String() {cSql}, oValue)
-    End Function
-
-    ''' <summary>Runs the statements on the library: "" when done, else the error.</summary>
-    Public Shared Function ChangeTable(ByVal oWj8RowV As DataRowView, ByVal aSqls() As String, _
-                                       ByVal nDetail As Enums.DatumOperDetail) As String
-        Try
-            z_Execute(oWj8RowV, aSqls, Nothing)
-            Return ""
-        Catch ex As Exception
-            Return ex.Message
-        End Try
-    End Function
-
-    ''' <summary>Copies the project's categories to the library's other projects: "" or the error.</summary>
-    Public Shared Function CopyFltoAllXm(ByVal oWj8RowV As DataRowView, ByVal cBmc As String) As String
-        ' The bookmark folder 998 is no data table and keeps its own; so does 403 in a ChChWj library.
-        Dim cTargets As String = "bmc In (Select bmc From wj5 Where bmc Not In ('998'" & _
-            If(CInt(oWj8RowV("XxkPurpose_i")) = Enums.XxkPurpose.ChChWj, ",'403'", "") & "))"
-        Try
-            z_Execute(oWj8RowV, New String() {"Delete From wj2 Where bmc <> ? And " & cTargets, _
-                "Insert Into wj2 (bmc, wjfl, flsm, flsx, bkey) Select wj5.bmc, wj2.wjfl, wj2.flsm, wj2.flsx, wj2.bkey" & _
-                " From wj5, wj2 Where wj2.bmc = ? And wj5.bmc <> wj2.bmc And wj5." & cTargets}, cBmc)
-            Return ""
-        Catch ex As Exception
-            Return ex.Message
-        End Try
-    End Function
-
     ''' <summary>Runs the statement on the library with its values as the parameters @p0, @p1, …</summary>
     Private Shared Function z_ChangeXxk(ByVal oWj8RowV As DataRowView, ByVal cSql As String, ByVal ParamArray aValues() As Object) As Integer
         If CInt(oWj8RowV("DaType_n")) = 0 Then
@@ -224,6 +159,44 @@ Public Class claDatumBusi
             oConn.Open()
             Return oCmd.ExecuteNonQuery()
         End Using
+    End Function
+
+    ''' <summary>Runs the statement on the library: the rows it changed.</summary>
+    Public Shared Function ChangeTable(ByVal oWj8RowV As DataRowView, ByVal cSql As String) As Integer
+        Return z_ChangeXxk(oWj8RowV, cSql)
+    End Function
+
+    ''' <summary>Runs the statement on the library with the value for its "?".</summary>
+    Public Shared Function ChangeTable(ByVal oWj8RowV As DataRowView, ByVal cSql As String, ByVal oValue As Object) As Integer
+        Return z_ChangeXxk(oWj8RowV, cSql.Replace("?", "@p0"), oValue)
+    End Function
+
+    ''' <summary>Runs the statements on the library: "" when done, else the error.</summary>
+    Public Shared Function ChangeTable(ByVal oWj8RowV As DataRowView, ByVal aSqls() As String, _
+                                       ByVal nDetail As Enums.DatumOperDetail) As String
+        Try
+            For Each cSql As String In aSqls
+                If cSql IsNot Nothing AndAlso cSql <> "" Then z_ChangeXxk(oWj8RowV, cSql)
+            Next
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
+    End Function
+
+    ''' <summary>Copies the project's categories to the library's other projects: "" or the error.</summary>
+    Public Shared Function CopyFltoAllXm(ByVal oWj8RowV As DataRowView, ByVal cBmc As String) As String
+        ' The bookmark folder 998 is no data table and keeps its own; so does 403 in a ChChWj library.
+        Dim cTargets As String = "bmc In (Select bmc From wj5 Where bmc Not In ('998'" & _
+            If(CInt(oWj8RowV("XxkPurpose_i")) = Enums.XxkPurpose.ChChWj, ",'403'", "") & "))"
+        Try
+            z_ChangeXxk(oWj8RowV, "Delete From wj2 Where bmc <> @p0 And " & cTargets, cBmc)
+            z_ChangeXxk(oWj8RowV, "Insert Into wj2 (bmc, wjfl, flsm, flsx, bkey) Select wj5.bmc, wj2.wjfl, wj2.flsm, wj2.flsx, wj2.bkey" & _
+                " From wj5, wj2 Where wj2.bmc = @p0 And wj5.bmc <> wj2.bmc And wj5." & cTargets, cBmc)
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
     End Function
 
     ''' <summary>
