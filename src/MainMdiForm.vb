@@ -66,11 +66,39 @@ Public Class MainMdiForm
     End Sub
 
     Private Sub menuSjjEdit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSjjEdit.Click
-        Throw New NotImplementedException()
+        z_SjjDialog(New forDataConll_1(1, My.Settings.DataConllName, shaDataConllPath))
     End Sub
 
     Private Sub menuSjjNew_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuSjjNew.Click
-        Throw New NotImplementedException()
+        z_SjjDialog(New forDataConll_1(2, "数据集2", ""))
+    End Sub
+
+    ''' <summary>
+    ''' Shows the data set dialog; on OK keeps the name and folder in the settings, opens the data
+    ''' set from its folder (made from the schema where the folder holds none) and rebuilds the window.
+    ''' </summary>
+    Private Sub z_SjjDialog(ByVal oForm As forDataConll_1)
+        If oForm.ShowDialog(Me) <> DialogResult.OK Then Return
+        For Each oChild As Form In MdiChildren
+            If TypeOf oChild Is forFileManager Then oChild.Close()
+        Next
+        Dim cOldPath As String = shaDataConllPath
+        Dim cDirectory As String = oForm.CjFolderBrowser1.texDirectory.Text.Trim
+        claDatumBusi.OpenSjj(cDirectory)
+        If Not IO.Directory.Exists(cOldPath) Then
+            ' The dialog moved the folder: the libraries in it moved along.
+            For Each oWj8RowV As DataRowView In shaWJ8_v
+                Dim cXxklj As String = oWj8RowV("xxklj").ToString.Trim
+                If cXxklj.StartsWith(cOldPath & "\") Then
+                    claDatumBusi.ChangeJl("Update wj8 Set xxklj = @p0 Where xxkbh = @p1", cDirectory & cXxklj.Substring(cOldPath.Length), oWj8RowV("xxkbh"))
+                End If
+            Next
+            shaWJ8_v = claDatumBusi.GetJlView("wj8", "Select * From wj8 Order By xxkbh")
+        End If
+        My.Settings.DataConllName = oForm.CjTextBox1.Text.Trim
+        My.Settings.DataConllPath = cDirectory
+        My.Settings.Save()
+        z_ShowXxkNew()
     End Sub
 
     Private Sub menuPack_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuPack.Click

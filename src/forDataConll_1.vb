@@ -58,8 +58,9 @@ Public Class forDataConll_1   '编辑 or 新建 数据集
         End If
 
         strPF = System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles)
-        ' This is a case-insensitive prefix test, so any subfolder of Program Files is refused.
-        If cDirectory.StartsWith(strPF, StringComparison.CurrentCultureIgnoreCase) Then
+        ' A case-insensitive prefix test: any subfolder of Program Files is refused; where the
+        ' system has no such folder (an empty value, as under Mono) nothing is refused.
+        If strPF <> "" AndAlso cDirectory.StartsWith(strPF, StringComparison.CurrentCultureIgnoreCase) Then
             MessageBox.Show("不能以系统默认的安装程序路径或其子目录作为‘数据集路径’！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             butConfirm.Enabled = True
             Return
