@@ -36,7 +36,7 @@ Public Module modFileSystem
     ''' </summary>
     Public Function FilenamesToNames(ByVal cFilenames As String) As String
         Dim aNames As New List(Of String)
-        For Each cFile As String In cFilenames.Split(New Char() {conFilenamesSep}, StringSplitOptions.RemoveEmptyEntries)
+        For Each cFile As String In FilenamesToArr(cFilenames)
             aNames.Add(IO.Path.GetFileName(cFile.Trim.Replace("\", "/")))
         Next
         Return String.Join("; ", aNames)
