@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
-''' <summary>Issue 4: making a library from the main menu (forXxkPurpose), and the file manager.</summary>
-Public Class Issue4LibraryTests
+''' <summary>Making a library from the main menu (forXxkPurpose), and the file manager.</summary>
+Public Class LibraryTests
     ''' <summary>Clicks 新建信息库; a timer picks the purpose in forXxkPurpose (题库 is its default) and clicks 关闭.</summary>
     Private Shared Sub z_NewXxkByMenu(ByVal oMenuXxk As ToolStripMenuItem, ByVal bTiku As Boolean)
         Dim oTimer As New Timer With {.Interval = 100}

@@ -2,7 +2,7 @@
 ''' The data set job (forDataConll_1 from the main window's menu): the move on edit, the keep-path
 ''' branch, the refusals.
 ''' </summary>
-Public Class Issue3DataSetTests
+Public Class DataSetTests
     Private za_Steps() As String
     Private zn_Step As Integer
 

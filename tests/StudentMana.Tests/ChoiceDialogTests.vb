@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The choice dialogs as their callers use them: construct, ShowDialog, click, read the answer.
 ''' </summary>
-Public Class Issue10ChoiceTests
+Public Class ChoiceDialogTests
 
     ' Shows the dialog as a caller does; oAct runs on it once shown and must close it.
     Private Function z_Dialog(ByVal oForm As Form, ByVal oAct As Action) As DialogResult

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The delete records job: the file manager's selection in forDeleteFile, its three modes and refusals.
 ''' </summary>
-Public Class Issue5DeleteTests
+Public Class DeleteTests
     Private maTexts As New List(Of String)
 
     ' A library with the sample records and the attachment file, open in a file manager.

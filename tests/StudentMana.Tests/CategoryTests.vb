@@ -1,5 +1,5 @@
-''' <summary>Issue 6: the categories job (forFlEdit) and the category picker (forFlMult).</summary>
-Public Class Issue6CategoryTests
+''' <summary>The categories job (forFlEdit) and the category picker (forFlMult).</summary>
+Public Class CategoryTests
     ''' <summary>Does the action on the next modal window (a message box or a dialog) once it is open.</summary>
     Private Shared Sub OnModal(ByVal oAct As Action(Of Form))
         Dim oTimer As New Timer With {.Interval = 100}

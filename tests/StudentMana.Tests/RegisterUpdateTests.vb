@@ -1,7 +1,7 @@
 ''' <summary>
-''' Issue 9: registering (always refused here) and checking for updates against a local site.
+''' Registering (always refused here) and checking for updates against a local site.
 ''' </summary>
-Public Class Issue9RegisterUpdateTests
+Public Class RegisterUpdateTests
     Private zn_Closed As Integer
     ''' <summary>The program's settings (My.Settings there).</summary>
     Private ReadOnly zo_Settings As Configuration.ApplicationSettingsBase = GetType(forRegister).Assembly.GetType("StudentMana.My.MySettings").GetProperty("Default").GetValue(Nothing)

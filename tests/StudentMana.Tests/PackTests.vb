@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The clean libraries job: forPackTable as MainMdiForm opens it, compacting the chosen libraries.
 ''' </summary>
-Public Class Issue8PackTests
+Public Class PackTests
     Private zc_Message As String
 
     ' Shows the dialog modally; oAct runs on its grid once shown. Message boxes are closed, their

@@ -1,7 +1,7 @@
 Imports OfficeOpenXml
 
 ''' <summary>The Excel templates job (forFilesOu2) and the field chooser (forSxSele).</summary>
-Public Class Issue7TemplateTests
+Public Class TemplateTests
     Private zo_Wj8RowV As DataRowView
     Private zo_Wj1bView As DataView
     Private zc_Folder As String
