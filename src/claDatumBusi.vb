@@ -171,13 +171,39 @@ Public Class claDatumBusi
         Return z_ChangeXxk(oWj8RowV, cSql.Replace("?", "@p0"), oValue)
     End Function
 
-    ''' <summary>Runs the statements on the library: "" when done, else the error.</summary>
+    ''' <summary>Runs the statements on the library in one transaction, all or none: "" when done, else the error.</summary>
     Public Shared Function ChangeTable(ByVal oWj8RowV As DataRowView, ByVal aSqls() As String, _
                                        ByVal nDetail As Enums.DatumOperDetail) As String
         Try
-            For Each cSql As String In aSqls
-                If cSql IsNot Nothing AndAlso cSql <> "" Then z_ChangeXxk(oWj8RowV, cSql)
-            Next
+            If CInt(oWj8RowV("DaType_n")) = 0 Then
+                Using oConn As New SqlConnection(oWj8RowV("sqllj").ToString)
+                    oConn.Open()
+                    Using oTrans As SqlTransaction = oConn.BeginTransaction()
+                        For Each cSql As String In aSqls
+                            If cSql IsNot Nothing AndAlso cSql <> "" Then
+                                Using oCmd As New SqlCommand(cSql, oConn, oTrans)
+                                    oCmd.ExecuteNonQuery()
+                                End Using
+                            End If
+                        Next
+                        oTrans.Commit()
+                    End Using
+                End Using
+            Else
+                Using oConn As New SqlCeConnection(XxkConnStr(oWj8RowV))
+                    oConn.Open()
+                    Using oTrans As SqlCeTransaction = oConn.BeginTransaction()
+                        For Each cSql As String In aSqls
+                            If cSql IsNot Nothing AndAlso cSql <> "" Then
+                                Using oCmd As New SqlCeCommand(cSql, oConn, oTrans)
+                                    oCmd.ExecuteNonQuery()
+                                End Using
+                            End If
+                        Next
+                        oTrans.Commit()
+                    End Using
+                End Using
+            End If
             Return ""
         Catch ex As Exception
             Return ex.Message

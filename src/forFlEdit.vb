@@ -671,17 +671,16 @@ Public Class forFlEdit
             Return -1
         End If
 
-        ' An imported XML set replaces the whole category list, so all stored rows for this table
-        ' are deleted first. Every imported row is then inserted as AddRow.
+        ' An imported XML set replaces the whole category list, so the statements begin with a
+        ' delete of all stored rows for this table. Every imported row is then inserted as AddRow.
+        Dim aSql1() As String = Nothing
+        Dim nIndex1 As Integer = -1
         If Me.zl_InputXml Then
-            Dim nCount8 As Integer
             Dim v2Wj2dump As String = "Delete From Wj2 Where bmc='" & z_SqlStr(Me.zc_Bmc) & "'"
-            nCount8 = claDatumBusi.ChangeTable(Me.zo_Wj8RowV, v2Wj2dump)
+            nIndex1 = 0 : aSql1 = New String() {v2Wj2dump}
         End If
 
         Dim cSql1, c_bmc, c_wjfl, c_flsm, c_flsx, c_bkey As String
-        Dim aSql1() As String = Nothing
-        Dim nIndex1 As Integer = -1
 
         cSql1 = ""
         For Each oWj2RowV1 As DataRowView In Me.zo_wj2View
@@ -713,7 +712,8 @@ Public Class forFlEdit
             End If
         Next
 
-        ' All statements are handed over in one call. If it fails, -1 keeps the dialog open.
+        ' All statements are handed over in one call, which stores all or none of them. If it
+        ' fails, -1 keeps the dialog open.
         If Not (aSql1 Is Nothing) AndAlso aSql1.Length > 0 Then
             Dim cReStr As String
             cReStr = claDatumBusi.ChangeTable(Me.zo_Wj8RowV, aSql1, Enums.DatumOperDetail.ModifyFl)

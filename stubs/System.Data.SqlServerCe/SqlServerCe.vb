@@ -52,12 +52,35 @@ Public NotInheritable Class SqlCeConnection
         zo_Conn.Open()
     End Sub
 
+    Public Function BeginTransaction() As SqlCeTransaction
+        Return New SqlCeTransaction(zo_Conn.BeginTransaction())
+    End Function
+
     Public Sub Close()
         zo_Conn.Close()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         zo_Conn.Dispose()
+    End Sub
+End Class
+
+''' <summary>A transaction of one connection: rolled back when disposed before Commit.</summary>
+Public NotInheritable Class SqlCeTransaction
+    Implements IDisposable
+
+    Friend ReadOnly zo_Trans As SqliteTransaction
+
+    Friend Sub New(ByVal oTrans As SqliteTransaction)
+        zo_Trans = oTrans
+    End Sub
+
+    Public Sub Commit()
+        zo_Trans.Commit()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        zo_Trans.Dispose()
     End Sub
 End Class
 
@@ -85,6 +108,10 @@ Public NotInheritable Class SqlCeCommand
 
     Public Sub New(ByVal cSql As String, ByVal oConn As SqlCeConnection)
         zo_Cmd = New SqliteCommand(cSql, oConn.zo_Conn)
+    End Sub
+
+    Public Sub New(ByVal cSql As String, ByVal oConn As SqlCeConnection, ByVal oTrans As SqlCeTransaction)
+        zo_Cmd = New SqliteCommand(cSql, oConn.zo_Conn, oTrans.zo_Trans)
     End Sub
 
     Public ReadOnly Property Parameters() As SqlCeParameterCollection

@@ -76,6 +76,34 @@ Public Class CategoryTests
     End Sub
 
     <Fact>
+    Public Sub XmlImportWhoseSaveFailsKeepsTheStoredCategories()
+        TestData.NewDataSet()
+        Dim nXxkbh As Integer = claDatumBusi.NewXxk(Enums.XxkPurpose.Normal)
+        Dim oForm As forFlEdit = Opened(nXxkbh)
+        ' A file whose added category repeats the root's key: storing it fails after the root.
+        Dim oTable As DataTable = Wj2(nXxkbh, "001").ToTable
+        oTable.Columns.Add("Tmp_nState", GetType(Integer))
+        oTable.Rows.Add("001", "01", "甲", "01", "001root")
+        Dim cFile As String = IO.Path.GetTempFileName()
+        modXmlFile.TableToXml(oTable, cFile)
+        OnModal(Sub(f)
+                    f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = cFile
+                    OnModal(Yes)
+                    CType(f.AcceptButton, Button).PerformClick()
+                End Sub)
+        GetType(forFlEdit).GetMethod("z_InputXml", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(oForm, Nothing)
+        Assert.NotNull(CType(Ctrl(oForm, "FlTreeView"), TreeView).Nodes.Find("Fl01", True).FirstOrDefault)
+        OnModal(Sub(f)
+                    OnModal(Yes)
+                    Yes(f)
+                End Sub)
+        Click(oForm, "butConfirm")
+        Assert.Equal(DialogResult.None, oForm.DialogResult)
+        Assert.Equal("= zzzzzz=zzzzzz", Rows(nXxkbh, "001"))
+        oForm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub TextImportPutsIndentedLinesAtTheirDepths()
         TestData.NewDataSet()
         Dim oForm As forFlEdit = Opened(claDatumBusi.NewXxk(Enums.XxkPurpose.Normal))
