@@ -452,6 +452,8 @@ Public Class forFilesOu2
                 tmpBoolean = False
             Else
                 tmpBoolean = True
+                ' z_OutExcel rebuilds the current row's template from the grid, so this row is made current.
+                Me.BindingContext(zo_Wj1dView).Position = i
             End If
             z_OutExcel(tmpBoolean, False)
 

@@ -107,6 +107,27 @@ Public Class TemplateTests
     End Sub
 
     <Fact>
+    Public Sub FieldChangeOfARowLeftBeforeConfirmRebuildsThatRowsTemplate()
+        z_InsertOne()
+        z_InsertOne()
+        Dim oForm As forFilesOu2 = z_Open(Nothing)
+        z_Click(oForm, "butEdit")
+        Dim oGrid As cjCheckGrid = oForm.Controls.Find("CjCheckGrid5", True)(0)
+        oGrid.z_CheckClear()
+        oGrid.z_CheckSet(New String() {"WJ1_C02"})
+        z_Click(oForm, "butSave")
+        Dim oRowsGrid As DataGridView = oForm.Controls.Find("DataGridView1", True)(0)
+        oRowsGrid.CurrentCell = oRowsGrid.Rows(1).Cells(0)
+        z_Click(oForm, "butConfirm")
+        Dim oRows() As DataRow = z_Wj1d().Select("", "ybbh")
+        Dim cBack As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".xlsx")
+        claDatumBusi.YbwjDownLoad(zo_Wj8RowV, "001", modFilesOu2.z_GetYbName(oRows(0)("ybbh")), cBack)
+        Assert.Equal("性别,,,|0", z_Heads(cBack))
+        claDatumBusi.YbwjDownLoad(zo_Wj8RowV, "001", modFilesOu2.z_GetYbName(oRows(1)("ybbh")), cBack)
+        Assert.Equal("班级,学号,姓名,|0", z_Heads(cBack))
+    End Sub
+
+    <Fact>
     Public Sub DuplicateOrEmptyNameAndNoFieldAreRefusedAndEditGoesOn()
         z_InsertOne()
         Dim oForm As forFilesOu2 = z_Open(Nothing)
