@@ -20,9 +20,9 @@ Public Class forFilesOu2
         zo_Wj1dView = oWj1dView
         ' Adds the working flag column to the caller's shared table. FormClosing removes it again,
         ' so a second dialog on the same table can only be built after this one has closed; adding
-        ' it twice throws.
+        ' it twice throws. Without a view (the source table could not be reached) Shown warns and closes.
         Dim oColumn As DataColumn = New DataColumn("Tmp_lYbgs", GetType(Boolean))
-        zo_Wj1dView.Table.Columns.Add(oColumn)
+        If Not zo_Wj1dView Is Nothing Then zo_Wj1dView.Table.Columns.Add(oColumn)
         zn_RowIndex = nRowIndex
         zc_YbTmpPath = cYbTmpPath
         za_NewZdmc = aZdmc
@@ -42,7 +42,7 @@ Public Class forFilesOu2
         zo_Wj1bView = oWj1bView
         zo_Wj1dView = oWj1dView
         Dim oColumn As DataColumn = New DataColumn("Tmp_lYbgs", GetType(Boolean))
-        zo_Wj1dView.Table.Columns.Add(oColumn)
+        If Not zo_Wj1dView Is Nothing Then zo_Wj1dView.Table.Columns.Add(oColumn)
         zn_RowIndex = nRowIndex
         zc_YbTmpPath = cYbTmpPath
         za_NewZdmc = aZdmc
@@ -482,7 +482,7 @@ Public Class forFilesOu2
         ' saved or cancelled.
         If Not butCancel.Enabled Then
             e.Cancel = True
-        Else
+        ElseIf Not zo_Wj1dView Is Nothing Then
             ' Any close other than Confirm rolls the whole table back. That undoes rows added,
             ' renamed, re-fielded or deleted in this session, and clears the edited flag.
             If Not Me.DialogResult = System.Windows.Forms.DialogResult.OK Then

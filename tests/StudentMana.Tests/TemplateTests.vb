@@ -147,6 +147,16 @@ Public Class TemplateTests
     End Sub
 
     <Fact>
+    Public Sub WithoutASourceTableTheDialogWarnsAndCloses()
+        Dim oForm As New forFilesOu2(zo_Wj8RowV, "001", zo_Wj1bView, Nothing, 0, zc_Folder, Nothing)
+        Assert.Equal(1, z_Answered(Sub()
+                                       oForm.Show()
+                                       Application.DoEvents()
+                                   End Sub))
+        Assert.True(oForm.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub FieldChooserReturnsCheckedInOrderAndFlagOneWantsWJ1_I81()
         Dim oForm As New forSxSele(zo_Wj1bView, New String() {"WJ1_C04", "WJ1_C01"}, 1)
         oForm.Show()
