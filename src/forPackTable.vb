@@ -149,7 +149,8 @@ Public Class forPackTable
         n += 1 : cSqls(n) = "ALTER INDEX ALL ON AccessLog REORGANIZE"
         n += 1 : cSqls(n) = "ALTER INDEX ALL ON XxkModiLog REORGANIZE"
         cLive = claDatumBusi.ChangeTable(oWj8RowV, cSqls, dllLihe_cj.Enums.DatumOperDetail.测试Mssql)
-        ' nRe is never changed, so every server library is listed as cleaned.
+        ' A library whose rebuild failed is left out of the cleaned list.
+        If cLive <> "" Then nRe = 0
         Return nRe
     End Function
     Private Function PackXxk_sdf(ByVal cSjkFile As String, ByVal cPwd As String) As Integer
@@ -172,12 +173,12 @@ Public Class forPackTable
         cConn = dllLihe_cj.DatumDea_s.GetConnectStr(cLjLive, cPwd)
 
         Try
-            Dim engine As New System.Data.SqlServerCe.SqlCeEngine(cConn)
+            Using engine As New System.Data.SqlServerCe.SqlCeEngine(cConn)
 
-            ' Compacts in place, keeping the existing connection settings.
-            engine.Compact(Nothing)
+                ' Compacts in place, keeping the existing connection settings.
+                engine.Compact(Nothing)
 
-            engine.Dispose()
+            End Using
         Catch ex As Exception
             MessageBox.Show("压缩数据库 " + cSjkFile + " 操作有误！" & vbCrLf & vbCrLf & ex.Message, _
             "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -85,6 +85,25 @@ Public Class DataSetTests
     End Sub
 
     <Fact>
+    Public Sub MoveFailingPartwayKeepsDataSetWholeInOldFolder()
+        Dim cOld As String = TestData.NewDataSet()
+        claDatumBusi.NewXxk(Enums.XxkPurpose.Tiku)
+        Dim cNew As String = cOld & "_moved"
+        ' A file in the target named like the data set's OutPut folder stops the move partway.
+        IO.Directory.CreateDirectory(cNew)
+        IO.File.WriteAllText(cNew & "/OutPut", "")
+        modMain.OpenStartSjj(New String() {cOld})
+        Using oMain As New MainMdiForm
+            oMain.Show()
+            z_EditSjj(oMain, cNew, "确定", "OK", "OK", "取消")
+        End Using
+        Assert.Equal(cOld, shaDataConllPath)
+        Assert.True(DTConllExist(cOld))
+        Assert.True(IO.File.Exists(cOld & "/Xxk001/Slwl_wj.sdf"))
+        Assert.Equal(1, claDatumBusi.GetJlView("wj8", "Select * From wj8").Count)
+    End Sub
+
+    <Fact>
     Public Sub EditToFolderWithDataSetOnlyChangesPath()
         Dim cOther As String = TestData.NewDataSet()
         Dim cOld As String = TestData.NewDataSet()
