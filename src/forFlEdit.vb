@@ -6,7 +6,7 @@ Public Class forFlEdit
     Inherits dllEvrerel_cj2.for_Mod1
 
     Private Enum enuRowState As Integer
-        NoCahange = 0
+        NoChange = 0
         Modified = 1
         AddRow = 2
         Deleted = 3
@@ -27,21 +27,21 @@ Public Class forFlEdit
     Private WithEvents zo_FlOutputStrip As ContextMenuStrip = modCMStripCrea.FlOutputStrip()
     Private zc_FlOutputName As String = ""
 
-    Private Const conPreSpaceLen As Integer = 2
+    Private Const conPreSpaceLen As Integer = 2      ' 每两个空格视为一层子项
 
     Public Sub New(ByVal nXxkbh As Integer, ByVal cTitle As String, ByVal cBmc As String, _
                     ByVal oWj2View As DataView, ByVal nXxkQx As Enums.XxkAccessQx, ByVal nXmqx As Enums.XmAccessQx)
         InitializeComponent()
         Dim cSizeArr() As String
-        Dim shaXDotYPlace As Single
+        Dim nFontSize As Single
         ' The tree font is never smaller than 10.
         If claPubunit.cjFontSize < 10 Then
-            shaXDotYPlace = 10
+            nFontSize = 10
         Else
-            shaXDotYPlace = claPubunit.cjFontSize
+            nFontSize = claPubunit.cjFontSize
         End If
 
-        FlTreeView.Font = New Font(claPubunit.cjFontType, shaXDotYPlace)
+        FlTreeView.Font = New Font(claPubunit.cjFontType, nFontSize)
         Me.zn_Xmqx = nXmqx
         Me.zc_Bmc = cBmc
 
@@ -288,7 +288,7 @@ Public Class forFlEdit
         Call z_DeleteRow(cWjfl)
     End Sub
 
-    Private Sub forFlEdit2_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
+    Private Sub forFlEdit_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         ' This keeps the button panel centred horizontally.
         Me.panButs.Left = Int(Me.Width / 2) - Int(Me.panButs.Width / 2)
         Me.cjLine1.Width = Me.Width - 10
@@ -399,8 +399,8 @@ Public Class forFlEdit
         i = 0
         lReLoop = True
         ' This takes the lowest free two-digit code under the parent, checked against the table
-        ' and not the tree. Parent "03" with "0301" taken gives "0303" if "0302" is free too? No:
-        ' it gives "0302". Only codes 01..99 exist per level.
+        ' and not the tree: parent "03" with "0301" taken gives "0302". Only codes 01..99 exist per
+        ' level.
         While lReLoop
             i = i + 1
             If i >= 100 Then
@@ -485,7 +485,7 @@ Public Class forFlEdit
                 oWj2RowV2("flsm") = cFlsm
                 ' Rows marked AddRow or Deleted keep their state. A renamed new row must still be
                 ' inserted, not updated.
-                If oWj2RowV2("Tmp_nState").GetType().ToString = GetType(DBNull).ToString OrElse oWj2RowV2("Tmp_nState") = enuRowState.NoCahange Then
+                If oWj2RowV2("Tmp_nState").GetType().ToString = GetType(DBNull).ToString OrElse oWj2RowV2("Tmp_nState") = enuRowState.NoChange Then
                     oWj2RowV2("Tmp_nState") = enuRowState.Modified
                 End If
                 oWj2RowV2.EndEdit()
@@ -552,7 +552,7 @@ Public Class forFlEdit
                     cFlsx_new = cFlsx_pre2 & cFlsx_test.Substring(cFlsx_pre2.Length)
                 End If
                 oWj2Row1("flsx") = cFlsx_new
-                If oWj2Row1("Tmp_nState").GetType().ToString = GetType(DBNull).ToString OrElse oWj2Row1("Tmp_nState") = enuRowState.NoCahange Then
+                If oWj2Row1("Tmp_nState").GetType().ToString = GetType(DBNull).ToString OrElse oWj2Row1("Tmp_nState") = enuRowState.NoChange Then
                     oWj2Row1("Tmp_nState") = enuRowState.Modified
                 End If
             End If
@@ -562,8 +562,6 @@ Public Class forFlEdit
         ' behind, so later steps must go through zo_wj2View.
         oWj2Table1.AcceptChanges()
         Me.zo_wj2View = New DataView(oWj2Table1, "", "flsx", DataViewRowState.CurrentRows)
-
-        oWj2Table1 = Nothing
 
         oSelectNode = Me.FlTreeView.SelectedNode
         oNewNode = oSelectNode.Clone
@@ -676,8 +674,8 @@ Public Class forFlEdit
         Dim aSql1() As String = Nothing
         Dim nIndex1 As Integer = -1
         If Me.zl_InputXml Then
-            Dim v2Wj2dump As String = "Delete From Wj2 Where bmc='" & z_SqlStr(Me.zc_Bmc) & "'"
-            nIndex1 = 0 : aSql1 = New String() {v2Wj2dump}
+            Dim cSqlDelete As String = "Delete From Wj2 Where bmc='" & z_SqlStr(Me.zc_Bmc) & "'"
+            nIndex1 = 0 : aSql1 = New String() {cSqlDelete}
         End If
 
         Dim cSql1, c_bmc, c_wjfl, c_flsm, c_flsx, c_bkey As String
@@ -728,25 +726,24 @@ Public Class forFlEdit
 
     Private Sub z_OutputText()
         Dim cStrTreeItems As String = Me.z_GetTreeItems(Me.FlTreeView)
-        Dim for4 As New dllEvrerel_cj2.forTxtEdit(cStrTreeItems, 0)
+        Dim oForTxtEdit As New dllEvrerel_cj2.forTxtEdit(cStrTreeItems, 0)
 
-        for4.Text = "编辑窗"
-        for4.ShowDialog()
+        oForTxtEdit.Text = "编辑窗"
+        oForTxtEdit.ShowDialog()
     End Sub
 
     Private Sub z_OutputXml()
         Dim cFiName As String
         Dim lResult1 As Boolean
         Dim result1 As DialogResult
-        Dim o1 As New System.Windows.Forms.SaveFileDialog()
+        Dim oFileDialog As New System.Windows.Forms.SaveFileDialog()
 
-        o1.InitialDirectory = shaDataConllPath & "\OutPut"
-        o1.Title = "导出Xml文件"
+        oFileDialog.InitialDirectory = shaDataConllPath & "\OutPut"
+        oFileDialog.Title = "导出Xml文件"
 
-        result1 = o1.ShowDialog()
+        result1 = oFileDialog.ShowDialog()
         If result1 = Windows.Forms.DialogResult.OK Then
-            cFiName = o1.FileName
-            result1 = DialogResult.Yes
+            cFiName = oFileDialog.FileName
             If System.IO.File.Exists(cFiName) Then
                 result1 = MessageBox.Show(cFiName & vbCrLf & vbCrLf & _
                         "发现同名文件，是否覆盖该文件？", "提示", MessageBoxButtons.YesNo)
@@ -781,15 +778,15 @@ Public Class forFlEdit
         cMsgTitle1 = "本操作用于添加分类文本：" & vbCrLf & "在‘编辑窗’中编辑新增的分类文本，每层子分类缩进二个空格。"
         z_ShowMsgBox(modMsgBox.zen_TsBh.TsBh_1002, cMsgTitle1, True)
 
-        Dim for5 As New dllEvrerel_cj2.forTxtEdit("")
+        Dim oForTxtEdit As New dllEvrerel_cj2.forTxtEdit("")
 
-        for5.Text = "编辑窗"
-        for5.ShowDialog()
+        oForTxtEdit.Text = "编辑窗"
+        oForTxtEdit.ShowDialog()
 
-        If for5.zl_Changed Then
+        If oForTxtEdit.zl_Changed Then
             Dim cStrText1 As String
 
-            With for5
+            With oForTxtEdit
                 cStrText1 = .TexStrEdit.Text.Trim()
             End With
 
@@ -803,19 +800,18 @@ Public Class forFlEdit
     Private Sub z_InputXml()
         Dim cFiName As String
         Dim result1 As DialogResult
-        Dim o1 As New System.Windows.Forms.OpenFileDialog()
+        Dim oFileDialog As New System.Windows.Forms.OpenFileDialog()
 
-        o1.Multiselect = False
-        o1.CheckFileExists = True
-        o1.Filter = "xml files (*.xml)|*.xml|txt files (*.txt)|*.txt|All files (*.*)|*.*"
-        o1.DefaultExt = "xml"
-        o1.InitialDirectory = shaDataConllPath & "\OutPut"
-        o1.Title = "选择分类设置文件"
+        oFileDialog.Multiselect = False
+        oFileDialog.CheckFileExists = True
+        oFileDialog.Filter = "xml files (*.xml)|*.xml|txt files (*.txt)|*.txt|All files (*.*)|*.*"
+        oFileDialog.DefaultExt = "xml"
+        oFileDialog.InitialDirectory = shaDataConllPath & "\OutPut"
+        oFileDialog.Title = "选择分类设置文件"
 
-        result1 = o1.ShowDialog()
+        result1 = oFileDialog.ShowDialog()
         If result1 = Windows.Forms.DialogResult.OK Then
-            cFiName = o1.FileName       ' 当 o1.CheckFileExists = true 时，按打开钮时已检查文件存在，所以这里无须再检查
-            result1 = DialogResult.Yes
+            cFiName = oFileDialog.FileName       ' 当 oFileDialog.CheckFileExists = true 时，按打开钮时已检查文件存在，所以这里无须再检查
             result1 = MessageBox.Show("此操作是用选中文件内的分类设置替换当前分类，是否执行替换操作？" & vbCrLf & vbCrLf & _
                         "按『是』键时替换； 按『否』键取消操作。", "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If result1 <> DialogResult.Yes Then
@@ -852,8 +848,6 @@ Public Class forFlEdit
     Public Sub z_AddStrToTree(ByVal cStr1 As String)
         Dim i, j, nTemp As Integer
         Dim nTempLen As Integer
-        ' 每两个空格视为一层子项
-        Dim conPreSpaceLen As Integer = 2
         Dim aStrItems() As String = namArrays.StrToArr(cStr1, True)
         Dim aFlsm1() As String
         Dim aWjfl1() As String
@@ -897,7 +891,6 @@ Public Class forFlEdit
 
     Private Function z_GetPareNode(ByVal oModNode As TreeNode, ByVal nMinusLen As Integer) As TreeNode
         Dim i, nTimes, nLeft As Integer
-        Dim conPreSpaceLen As Integer = 2
         If oModNode Is Nothing Then Return Nothing
 
         nLeft = 0
@@ -990,7 +983,7 @@ Public Class forFlEdit
         End If
         If oNode.Nodes.Count > 0 Then
             For Each oNode1 As TreeNode In oNode.Nodes
-                cRe &= vbCrLf & z_GetNodeItems(oNode1, nPreLen + 2)
+                cRe &= vbCrLf & z_GetNodeItems(oNode1, nPreLen + conPreSpaceLen)
             Next
         End If
         Return cRe
