@@ -109,14 +109,14 @@ Public Class forFilesOu2
     Private Sub z_RowChanged()
         ' The grid is cleared first, so having no row or an empty ybgs leaves nothing checked.
         CjCheckGrid5.z_CheckClear()
-        Dim zo_Wj1dRowV As DataRowView = z_GetWj1dRowV()
+        Dim oWj1dRowV As DataRowView = z_GetWj1dRowV()
 
-        If zo_Wj1dRowV Is Nothing Then Return
+        If oWj1dRowV Is Nothing Then Return
 
-        Dim cYbgs As String = zo_Wj1dRowV("ybgs")
+        Dim cYbgs As String = oWj1dRowV("ybgs")
         If cYbgs.Length <= 0 Then Return
-        Dim za_ZdmcChecked As String() = dllCommon_cj.namArrays.StrToArr(cYbgs, False)
-        CjCheckGrid5.z_CheckSet(za_ZdmcChecked)
+        Dim aZdmcChecked As String() = dllCommon_cj.namArrays.StrToArr(cYbgs, False)
+        CjCheckGrid5.z_CheckSet(aZdmcChecked)
     End Sub
 
     Public Sub z_EditMode(ByVal OnOff As Boolean)
@@ -184,27 +184,27 @@ Public Class forFilesOu2
     Private Sub z_Wj1dViewDel()
         Dim cYbName As String
 
-        Dim zo_Wj1dRowV As DataRowView = z_GetWj1dRowV()
+        Dim oWj1dRowV As DataRowView = z_GetWj1dRowV()
         ' The local template copy is removed at once. Rolling the table back on close does not
         ' bring this file back.
-        cYbName = modFilesOu2.z_GetTempYbFile(zc_YbTmpPath, zo_Wj1dRowV("ybmc").ToString.Trim)
+        cYbName = modFilesOu2.z_GetTempYbFile(zc_YbTmpPath, oWj1dRowV("ybmc").ToString.Trim)
         If System.IO.File.Exists(cYbName) Then
             dllLihe_cj.modFileSystem.FileSysOperation(cYbName, "", dllLihe_cj.Enums.DatumOperDetail.ybwjClear, False)
         End If
 
-        zo_Wj1dRowV.Row.EndEdit() '按照网上资料，无变化也要先EndEdit掉，否则，Delete无效！
+        oWj1dRowV.Row.EndEdit() '按照网上资料，无变化也要先EndEdit掉，否则，Delete无效！
 
         ' Only rows that already exist in the database need a delete on Confirm. A row added in
         ' this session is just dropped. The array grows by one each time: with 2 entries, ReDim to
         ' upper bound 2 and store at index 2.
-        If zo_Wj1dRowV.Row.RowState <> DataRowState.Added Then
-            Dim za_Ybbh_Len As Integer = 0
-            If Not za_YbbhDel Is Nothing AndAlso za_YbbhDel.Length > 0 Then za_Ybbh_Len = za_YbbhDel.Length
-            ReDim Preserve za_YbbhDel(za_Ybbh_Len)
-            za_YbbhDel(za_Ybbh_Len) = zo_Wj1dRowV("ybbh")
+        If oWj1dRowV.Row.RowState <> DataRowState.Added Then
+            Dim nYbbhLen As Integer = 0
+            If Not za_YbbhDel Is Nothing AndAlso za_YbbhDel.Length > 0 Then nYbbhLen = za_YbbhDel.Length
+            ReDim Preserve za_YbbhDel(nYbbhLen)
+            za_YbbhDel(nYbbhLen) = oWj1dRowV("ybbh")
         End If
 
-        zo_Wj1dRowV.Delete()
+        oWj1dRowV.Delete()
         z_RowChanged()
         If zo_Wj1dView.Count <= 0 Then z_EditMode2()
     End Sub
@@ -219,11 +219,11 @@ Public Class forFilesOu2
             zl_Wj1dEdited = True
             For i = 0 To za_YbbhDel.Length - 1
                 cSql = "Delete From wj1d Where bmc='" & cBmc.Replace("'", "''") & "' AND ybbh=" & CInt(za_YbbhDel(i)).ToString
-                Dim an_affectCount As Integer = claDatumBusi.ChangeTable(zo_Wj8RowV, cSql)
+                Dim nAffectCount As Integer = claDatumBusi.ChangeTable(zo_Wj8RowV, cSql)
 
                 ' The stored template file is removed only when the database delete actually hit a
                 ' row.
-                If an_affectCount > 0 Then
+                If nAffectCount > 0 Then
                     cYbmc = modFilesOu2.z_GetYbName(za_YbbhDel(i))
                     claDatumBusi.YbwjDelete(zo_Wj8RowV, zc_Bmc_ks, cYbmc)
                 End If
@@ -237,71 +237,70 @@ Public Class forFilesOu2
         Return Me.BindingContext(zo_Wj1dView).Current
     End Function
 
-    ''' <summary>z_OutExcel</summary>
-    ''' <param name="hasTitleChanged1">是否须要执行增加表头</param>
+    ''' <summary>Rebuilds the headers of the current row's template file and/or opens the file.</summary>
+    ''' <param name="lTitleChanged">是否须要执行增加表头</param>
     ''' <param name="lOpen">是否要打开样板文件</param>
-    Private Function z_OutExcel(ByVal hasTitleChanged1 As Boolean, ByVal lOpen As Boolean) As Integer
-        Dim an_AppRtn As Integer = 0
+    Private Function z_OutExcel(ByVal lTitleChanged As Boolean, ByVal lOpen As Boolean) As Integer
+        Dim nAppRtn As Integer = 0
         ' There is nothing to do unless the headers must be rebuilt or the file is to be opened.
-        If Not hasTitleChanged1 AndAlso Not lOpen Then Return an_AppRtn
+        If Not lTitleChanged AndAlso Not lOpen Then Return nAppRtn
 
-        Dim zdmc As Array = CjCheckGrid5.z_GetSxZdmc
-        If zdmc Is Nothing Then
+        Dim aZdmc As Array = CjCheckGrid5.z_GetSxZdmc
+        If aZdmc Is Nothing Then
             MessageBox.Show("没有选择要输出的‘字段名称’！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Return an_AppRtn
+            Return nAppRtn
         End If
 
-        Dim zo_Wj1dRowV As DataRowView = z_GetWj1dRowV()
-        Dim ybbh As Integer = zo_Wj1dRowV("ybbh")
-        Dim ybmc As String = zo_Wj1dRowV("Ybmc").ToString.Trim
-        Dim tmpFile As String = modFilesOu2.z_GetTempYbFile(zc_YbTmpPath, ybmc)
+        Dim oWj1dRowV As DataRowView = z_GetWj1dRowV()
+        Dim nYbbh As Integer = oWj1dRowV("ybbh")
+        Dim cYbmc As String = oWj1dRowV("Ybmc").ToString.Trim
+        Dim cTmpFile As String = modFilesOu2.z_GetTempYbFile(zc_YbTmpPath, cYbmc)
 
         ' A file is downloaded only for rows already saved. A new row has no stored template yet.
-        If Not System.IO.File.Exists(tmpFile) AndAlso zo_Wj1dRowV.Row.RowState <> DataRowState.Added Then
-            Dim cDownRtn As String = claDatumBusi.YbwjDownLoad(zo_Wj8RowV, zc_Bmc_ks, modFilesOu2.z_GetYbName(ybbh), tmpFile)
+        If Not System.IO.File.Exists(cTmpFile) AndAlso oWj1dRowV.Row.RowState <> DataRowState.Added Then
+            claDatumBusi.YbwjDownLoad(zo_Wj8RowV, zc_Bmc_ks, modFilesOu2.z_GetYbName(nYbbh), cTmpFile)
         End If
 
-        Dim ll_existYbWj As Boolean
-        If System.IO.File.Exists(tmpFile) Then
-            ll_existYbWj = True
+        Dim lExistYbWj As Boolean
+        If System.IO.File.Exists(cTmpFile) Then
+            lExistYbWj = True
         Else
-            ll_existYbWj = False
-            Dim zcDir As String = System.IO.Path.GetDirectoryName(tmpFile)
-            If Not System.IO.Directory.Exists(zcDir) Then System.IO.Directory.CreateDirectory(zcDir)
+            lExistYbWj = False
+            Dim cDir As String = System.IO.Path.GetDirectoryName(cTmpFile)
+            If Not System.IO.Directory.Exists(cDir) Then System.IO.Directory.CreateDirectory(cDir)
         End If
 
         If lOpen Then
             ' An existing file is opened as it is only when its headers need no rebuild. Otherwise
             ' the code falls through and regenerates it.
-            If ll_existYbWj AndAlso Not hasTitleChanged1 Then
-                dllLihe_cj2.modOpenFile.OpenFileID(tmpFile)
-                Return an_AppRtn
+            If lExistYbWj AndAlso Not lTitleChanged Then
+                dllLihe_cj2.modOpenFile.OpenFileID(cTmpFile)
+                Return nAppRtn
             End If
         End If
 
         ' xxkmc is passed only when no template file exists yet. For an existing file an empty
         ' string is passed.
-        Dim cXxkmc As String = If(Not tmpFile Is Nothing AndAlso System.IO.File.Exists(tmpFile), "", zo_Wj8RowV("xxkmc").Trim)
+        Dim cXxkmc As String = If(Not cTmpFile Is Nothing AndAlso System.IO.File.Exists(cTmpFile), "", zo_Wj8RowV("xxkmc").Trim)
 
         Dim ePurpose As dllLihe_cj.Enums.XxkPurpose = modXxkCMStripAcce.GetXxPurpose(zo_Wj8RowV("xxkbh"))
         ' The value is 1 only for the stuJbBg purpose when the department string is not "403".
         If zc_Bmc_ks <> "403" AndAlso ePurpose = dllLihe_cj.Enums.XxkPurpose.stuJbBg Then
-            an_AppRtn = 1
+            nAppRtn = 1
         Else
-            an_AppRtn = 0
+            nAppRtn = 0
         End If
-        Return modOutExcel.z_OutExce_Yb(hasTitleChanged1, lOpen, zdmc, tmpFile, cXxkmc, zo_WaitMess, an_AppRtn)
+        Return modOutExcel.z_OutExce_Yb(lTitleChanged, lOpen, aZdmc, cTmpFile, cXxkmc, zo_WaitMess, nAppRtn)
 
     End Function
 
     ''' <summary>
-    ''' z_NewYbwjEdit 
+    ''' Adds a new template row with the given fields checked and starts editing it.
     ''' </summary>
-    ''' <param name="za_NewZdmc"></param>
-    ''' <remarks>DataGridViewLicen2NamOrForm_1Initxls 时，新建的最后添加数据时调用</remarks>
-    Private Sub z_NewYbwjEdit(ByVal za_NewZdmc As Object)
+    ''' <remarks>由 Shown 在调用者传入字段列表时调用</remarks>
+    Private Sub z_NewYbwjEdit(ByVal aNewZdmc As Object)
         z_AddNewRow()
-        CjCheckGrid5.z_CheckSet(za_NewZdmc)
+        CjCheckGrid5.z_CheckSet(aNewZdmc)
         z_EditMode(True)
     End Sub
 
@@ -331,8 +330,8 @@ Public Class forFilesOu2
     End Sub
 
     Private Sub butSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butSave.Click
-        Dim za_ZdmcChecked As String() = CjCheckGrid5.z_CheckedZdmc
-        If za_ZdmcChecked Is Nothing OrElse za_ZdmcChecked.Length = 0 Then
+        Dim aZdmcChecked As String() = CjCheckGrid5.z_CheckedZdmc
+        If aZdmcChecked Is Nothing OrElse aZdmcChecked.Length = 0 Then
             MessageBox.Show("没有选择要输出的‘字段名称’！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End If
@@ -340,24 +339,20 @@ Public Class forFilesOu2
         ' Pushes the text typed in TexWjmc into the bound row before ybmc is read.
         Me.BindingContext(zo_Wj1dView).EndCurrentEdit()
 
-        Dim zo_Wj1dRowV As DataRowView = z_GetWj1dRowV()
-        Dim cYbmc As String = zo_Wj1dRowV("ybmc").ToString.Trim
+        Dim oWj1dRowV As DataRowView = z_GetWj1dRowV()
+        Dim cYbmc As String = oWj1dRowV("ybmc").ToString.Trim
         ' If either check fails, the dialog stays in edit mode. The name is already written into
         ' the row.
         If Not modFilesOu2.z_IsOk_Ybmc(zo_Wj1dView, cYbmc, 1) Then Return
         If Not modFilesOu2.z_YbmcChange(cYbmc, zc_YbmcOld, zc_YbTmpPath) Then Return
-        ''''''ybmc变更？ybmc change? over!''''''''
-
-        ''''''ybgs变更？ybgs change? 直接在后面拼写sql！'''''
-
-        Dim cYbgs As String = dllCommon_cj.namArrays.ArrToStr(za_ZdmcChecked, False)
+        Dim cYbgs As String = dllCommon_cj.namArrays.ArrToStr(aZdmcChecked, False)
         If cYbgs Is Nothing Then cYbgs = ""
 
         ' The flag is set only on a real change to the field list. It later triggers a header
         ' rebuild on Open and on Confirm.
-        If zo_Wj1dRowV("ybgs") <> cYbgs Then
-            zo_Wj1dRowV("ybgs") = cYbgs
-            zo_Wj1dRowV("Tmp_lYbgs") = True
+        If oWj1dRowV("ybgs") <> cYbgs Then
+            oWj1dRowV("ybgs") = cYbgs
+            oWj1dRowV("Tmp_lYbgs") = True
         End If
 
         z_EditMode(False)
@@ -366,10 +361,10 @@ Public Class forFilesOu2
     Private Sub butCance2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butCance2.Click
         Me.BindingContext(zo_Wj1dView).CancelCurrentEdit()
         z_EditMode(False)
-        Dim zo_Wj1dRowV As DataRowView = z_GetWj1dRowV()
+        Dim oWj1dRowV As DataRowView = z_GetWj1dRowV()
         ' After the cancel, a row whose ybgs is still empty is removed. This covers a new row that
         ' was never saved.
-        If zo_Wj1dRowV("ybgs") = "" Then z_Wj1dViewDel()
+        If oWj1dRowV("ybgs") = "" Then z_Wj1dViewDel()
     End Sub
 
     Private Sub butPrevious_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butPrevious.Click
@@ -383,22 +378,22 @@ Public Class forFilesOu2
         Dim cMsg As String = "    打开样板文件后，可以设置行宽，列宽，字体，字颜色，背景，单元格字段，以及头三行的内容。" & vbCrLf & _
                              "    第四行是报表各列的抬头名称，可以变更抬头名称，但不能变更该行的用途！"
 
-        Dim a_needYwbt As Boolean
-        Dim zo_Wj1dRowV As DataRowView = z_GetWj1dRowV()
+        Dim lNeedYwbt As Boolean
+        Dim oWj1dRowV As DataRowView = z_GetWj1dRowV()
 
         ' Rows that were never re-fielded hold DBNull in the added column, so this test must come
         ' before the comparison.
-        If Not zo_Wj1dRowV("Tmp_lYbgs") Is System.DBNull.Value AndAlso zo_Wj1dRowV("Tmp_lYbgs") = True Then
+        If Not oWj1dRowV("Tmp_lYbgs") Is System.DBNull.Value AndAlso oWj1dRowV("Tmp_lYbgs") = True Then
             cMsg &= vbCrLf & vbCrLf & _
             "注：当前的输出参数已经变更，样板文件的‘抬头名称’将自动被相应调整。"
-            a_needYwbt = True
+            lNeedYwbt = True
         Else
-            a_needYwbt = False
+            lNeedYwbt = False
         End If
 
         MessageBox.Show(cMsg, "提示  ")
 
-        z_OutExcel(a_needYwbt, True)
+        z_OutExcel(lNeedYwbt, True)
     End Sub
 
     Private Sub butConfirm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butConfirm.Click
@@ -406,37 +401,36 @@ Public Class forFilesOu2
         ' Deletions run first, because deleted rows no longer appear in the view loop below.
         ' DataView shows only current rows.
         z_Wj1dDelete() '如果没有，就啥都不干，有的话，就删除DB中的记录
-        Dim cMsg As String = ""
         Dim cBmc As String = zc_Bmc_ks
-        Dim Zc_YwjPath As String
+        Dim cYbwjPath As String
 
         For i As Integer = 0 To zo_Wj1dView.Count - 1
 
-            Dim zo_Wj1dRowV As DataRowView = zo_Wj1dView.Item(i)
-            Dim cYbmc As String = zo_Wj1dRowV("ybmc").Trim
-            Dim cUniqueKey As String = zo_Wj1dRowV("UniqueKey").Trim
-            Dim YbBh As Integer = zo_Wj1dRowV("Ybbh")
+            Dim oWj1dRowV As DataRowView = zo_Wj1dView.Item(i)
+            Dim cYbmc As String = oWj1dRowV("ybmc").Trim
+            Dim cUniqueKey As String = oWj1dRowV("UniqueKey").Trim
+            Dim nYbbh As Integer = oWj1dRowV("Ybbh")
 
 
-            Dim cYbgs As String = zo_Wj1dRowV("ybgs").Trim
+            Dim cYbgs As String = oWj1dRowV("ybgs").Trim
 
             Dim cSql1 As String = ""
             Dim cSql2 As String = ""
             ' A new row is inserted with an empty ybgs. The field list is then written by a
             ' separate update that passes cYbgs as the parameter for "?".
-            If zo_Wj1dRowV.Row.RowState = DataRowState.Added Then
+            If oWj1dRowV.Row.RowState = DataRowState.Added Then
                 zl_Wj1dEdited = True
-                cSql1 = "Insert Into wj1d (ybbh, ybmc, ybgs, uniquekey, bmc) Values (" & YbBh.ToString & ", '" & zo_Wj1dRowV("ybmc").Trim.Replace("'", "''") & "'" & ", ''" & ", '" & zo_Wj1dRowV("uniquekey").Trim.Replace("'", "''") & "'" & ", '" & zo_Wj1dRowV("bmc").Trim.Replace("'", "''") & "'" & ")"
+                cSql1 = "Insert Into wj1d (ybbh, ybmc, ybgs, uniquekey, bmc) Values (" & nYbbh.ToString & ", '" & oWj1dRowV("ybmc").Trim.Replace("'", "''") & "'" & ", ''" & ", '" & oWj1dRowV("uniquekey").Trim.Replace("'", "''") & "'" & ", '" & oWj1dRowV("bmc").Trim.Replace("'", "''") & "'" & ")"
                 cSql2 = "Update wj1d Set ybgs= ? Where bmc='" & cBmc.Replace("'", "''") & "' AND UniqueKey='" & cUniqueKey.Replace("'", "''") & "'"
 
-            ElseIf zo_Wj1dRowV.Row.RowState = DataRowState.Modified Then
+            ElseIf oWj1dRowV.Row.RowState = DataRowState.Modified Then
                 zl_Wj1dEdited = True
 
-                If zo_Wj1dRowV.Row("ybmc", DataRowVersion.Original).ToString.Trim <> cYbmc Then
+                If oWj1dRowV.Row("ybmc", DataRowVersion.Original).ToString.Trim <> cYbmc Then
                     cSql1 = "Update wj1d Set ybmc='" & cYbmc.Replace("'", "''") & "' Where bmc='" & cBmc.Replace("'", "''") & "' AND UniqueKey='" & cUniqueKey.Replace("'", "''") & "'"
                 End If
 
-                If zo_Wj1dRowV.Row("ybgs", DataRowVersion.Original).ToString.Trim <> cYbgs Then
+                If oWj1dRowV.Row("ybgs", DataRowVersion.Original).ToString.Trim <> cYbgs Then
                     cSql2 = "Update wj1d Set ybgs= ? Where bmc='" & cBmc.Replace("'", "''") & "' AND UniqueKey='" & cUniqueKey.Replace("'", "''") & "'"
                 End If
             End If
@@ -444,23 +438,23 @@ Public Class forFilesOu2
             If cSql1 <> "" Then claDatumBusi.ChangeTable(zo_Wj8RowV, cSql1) '这是修改数据库的Sql语句执行
             If cSql2 <> "" Then claDatumBusi.ChangeTable(zo_Wj8RowV, cSql2, cYbgs) '这是修改数据库的Sql语句执行
 
-            Dim tmpBoolean As Boolean
+            Dim lTitleChanged As Boolean
             ' The flag is DBNull unless Save changed the field list. With False here and no open
             ' request, z_OutExcel returns at once, so only rows whose fields changed have their
             ' template rebuilt.
-            If zo_Wj1dRowV("Tmp_lYbgs") Is System.DBNull.Value OrElse zo_Wj1dRowV("Tmp_lYbgs") = False Then
-                tmpBoolean = False
+            If oWj1dRowV("Tmp_lYbgs") Is System.DBNull.Value OrElse oWj1dRowV("Tmp_lYbgs") = False Then
+                lTitleChanged = False
             Else
-                tmpBoolean = True
+                lTitleChanged = True
                 ' z_OutExcel rebuilds the current row's template from the grid, so this row is made current.
                 Me.BindingContext(zo_Wj1dView).Position = i
             End If
-            z_OutExcel(tmpBoolean, False)
+            z_OutExcel(lTitleChanged, False)
 
-            Zc_YwjPath = modFilesOu2.z_GetTempYbFile(zc_YbTmpPath, cYbmc)
+            cYbwjPath = modFilesOu2.z_GetTempYbFile(zc_YbTmpPath, cYbmc)
             ' Every remaining row's file is uploaded. All rows use the one time stamp taken when
             ' the form was created.
-            claDatumBusi.YbwjUpLoad(zo_Wj8RowV, zc_Bmc_ks, modFilesOu2.z_GetYbName(YbBh), Zc_YwjPath, zt_TimeNow) '将样板文件上传向数库
+            claDatumBusi.YbwjUpLoad(zo_Wj8RowV, zc_Bmc_ks, modFilesOu2.z_GetYbName(nYbbh), cYbwjPath, zt_TimeNow) '将样板文件上传向数库
 
         Next
         ' Run only after every row is written, so the row states stay Added or Modified during the
