@@ -16,24 +16,24 @@ Public Class forCheckUpdate
     End Sub
 
     Private Sub butChecUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butChecUpdate.Click
-        Dim z_FilePath As String = shaDefaultPath & "\EvrerelUpdate_new"
+        Dim cFilePath As String = shaDefaultPath & "\EvrerelUpdate_new"
 
-        Dim z_FileName As String = z_FilePath & "\DownOk_all.cj"
+        Dim cFileName As String = cFilePath & "\DownOk_all.cj"
         ' This marker file means an update is already downloaded, so the site is not contacted
         ' again.
-        If IO.File.Exists(z_FileName) = True Then
-            Dim z_Mess As String = "最新升级程序已经下载完毕，需重新启动本软件，完成升级操作。"
-            MessageBox.Show(z_Mess, "提示", MessageBoxButtons.OK)
+        If IO.File.Exists(cFileName) = True Then
+            Dim cMess As String = "最新升级程序已经下载完毕，需重新启动本软件，完成升级操作。"
+            MessageBox.Show(cMess, "提示", MessageBoxButtons.OK)
 
-            ediUpdateMess.Text = z_Mess
+            ediUpdateMess.Text = cMess
             Exit Sub
         End If
 
         butChecUpdate.Enabled = False
         ShowMess("连接官网，检查软件版本 ...", zo_WaitMess)
 
-        Dim z_MessResault As String = z_CheckUpdate()
-        ediUpdateMess.Text = z_MessResault
+        Dim cMessResult As String = z_CheckUpdate()
+        ediUpdateMess.Text = cMessResult
 
         NoShow(zo_WaitMess)
         butChecUpdate.Enabled = True

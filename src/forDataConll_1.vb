@@ -48,10 +48,10 @@ Public Class forDataConll_1   '编辑 or 新建 数据集
         ' Disabled against repeated clicks; every early exit enables it again.
         butConfirm.Enabled = False
 
-        Dim strPF, cDirectory, shaDtConllNameNew As String
+        Dim strPF, cDirectory, cDtConllName As String
         cDirectory = CjFolderBrowser1.texDirectory.Text.Trim
-        shaDtConllNameNew = CjTextBox1.Text.Trim
-        If shaDtConllNameNew = "" OrElse cDirectory.Length = 0 Then
+        cDtConllName = CjTextBox1.Text.Trim
+        If cDtConllName = "" OrElse cDirectory.Length = 0 Then
             MessageBox.Show("‘数据集名称’或‘数据集路径’不能为空值！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             butConfirm.Enabled = True
             Return
@@ -78,7 +78,7 @@ Public Class forDataConll_1   '编辑 or 新建 数据集
         End If
         ' Applies only to editing, when the path changed and the old folder still exists.
         If AppType = 1 AndAlso (cDirectory <> DtConllPath And IO.Directory.Exists(DtConllPath)) Then
-            Dim shaWanc As String = ""
+            Dim cOperation As String = ""
             ' If the target already has a data set, nothing is moved; only the stored path
             ' changes.
             If DTConllExist(cDirectory) Then '变更路径后的目标位置中已有数据集
@@ -94,14 +94,14 @@ Public Class forDataConll_1   '编辑 or 新建 数据集
                     butConfirm.Enabled = True
                     Exit Sub
                 Else
-                    shaWanc = "MoveFolder"
+                    cOperation = "MoveFolder"
                 End If
             End If
             ' Detach only when the edited set is the current one; this has to happen before the
             ' move, or the folder's files could still be in use.
             If AppType = 1 AndAlso DtConllPath = shaDataConllPath Then claDatumBusi.DetachSjj() '(当前数据集路径) 分离当前数据集
 
-            If shaWanc = "MoveFolder" Then
+            If cOperation = "MoveFolder" Then
                 ' The move also removes the old folder, so that folder must be writable as well.
                 If Not namEnvironment.DirWriteOk(DtConllPath, True) Then
                     butConfirm.Enabled = True
