@@ -48,7 +48,7 @@ Public Class forDeleteFile
     End Sub
 
     Private Sub forDeleteFile_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        Dim zc_Sort As String
+        Dim cSort As String
         Dim wj5RowV As DataRowView
 
         ' 查找选中行的记录集
@@ -80,11 +80,10 @@ Public Class forDeleteFile
 
         ' 设置排序
         If zo_forFileMana.CjWj1Grid1.SortedColumn IsNot Nothing Then
-            zc_Sort = modSortField.SortToBpxzd(zo_forFileMana.CjWj1Grid1.SortedColumn.Name, _
+            cSort = modSortField.SortToBpxzd(zo_forFileMana.CjWj1Grid1.SortedColumn.Name, _
                 CInt(zo_forFileMana.CjWj1Grid1.SortOrder))
 
-            Dim ostruGridSort As modSortField.struGridSort = New modSortField.struGridSort
-            ostruGridSort = modSortField.BpxzdToSort(zc_Sort)
+            Dim ostruGridSort As modSortField.struGridSort = modSortField.BpxzdToSort(cSort)
 
             ' An empty column name means no matching sort, so the main grid's order is not copied.
             If ostruGridSort.cColName.Length > 0 Then
@@ -169,8 +168,8 @@ Public Class forDeleteFile
     ' 功能：显示状态
     '
     Private Sub z_ShowState()
-        Dim rQwMC As DataRowView
-        Dim zc_FilNames As String
+        Dim oWj1RowV As DataRowView
+        Dim cFilNames As String
 
         If zn_Reccount = 0 Then
             butConfirm.Focus()
@@ -186,10 +185,10 @@ Public Class forDeleteFile
 
                 z_CurRecord()
 
-                rQwMC = wj1View(zn_RowPosition)
-                zc_FilNames = CStr(rQwMC("filenames").Trim)
-                If zc_FilNames.Length > 0 Then
-                    texLjwjNames.Text = "附件: " & FilenamesToNames(zc_FilNames)
+                oWj1RowV = wj1View(zn_RowPosition)
+                cFilNames = oWj1RowV("filenames").Trim
+                If cFilNames.Length > 0 Then
+                    texLjwjNames.Text = "附件: " & FilenamesToNames(cFilNames)
                 Else
                     texLjwjNames.Text = ""
                 End If
@@ -201,19 +200,19 @@ Public Class forDeleteFile
     ' 功能：删除记录
     '
     Private Sub z_Delete()
-        Dim wCStr As String                     ' 返回消息
+        Dim cReMess As String                     ' 返回消息
         Dim nDeleType As Integer                 ' 删除的方式
         ' 其他变量
         Dim nNotDel As Integer
 
         ' 没有选择存放到废纸篓并且没有选择删除书签
         If Not CjCheckBox1.Checked AndAlso Not radiDelSqjl.Checked Then
-            Dim zn_Result As Integer
-            zn_Result = MessageBox.Show("共计有 " & zn_Reccount.ToString & " 条记录要被删除。" & vbNewLine & _
+            Dim nResult As Integer
+            nResult = MessageBox.Show("共计有 " & zn_Reccount.ToString & " 条记录要被删除。" & vbNewLine & _
                 "注：删除的记录（包括附件）将不进""回收站""被彻底删除！" & vbNewLine & vbNewLine & _
                 "是否执行删除操作？" _
                 , "提示", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            If zn_Result = DialogResult.No Then Exit Sub
+            If nResult = DialogResult.No Then Exit Sub
         End If
 
         ' 0 deletes for good, 1 moves to the wastebasket, 2 removes bookmarks only; the
@@ -228,21 +227,21 @@ Public Class forDeleteFile
         End If
 
         nNotDel = 0
-        wCStr = modDeleteFile.z_DeleteFile(zo_forFileMana, wj1View, zo_WaitMess, nDeleType, nNotDel)
+        cReMess = modDeleteFile.z_DeleteFile(zo_forFileMana, wj1View, zo_WaitMess, nDeleType, nNotDel)
 
-        If wCStr = "" Then
+        If cReMess = "" Then
             ' nNotDel counts rows refused for lack of rights. Example: 5 rows with 5 refused
             ' reports no rights at all; with 2 refused it reports 2 rows left.
             If wj1View.Count - nNotDel <= 0 Then
-                wCStr = "用户对选中的记录没有删除权限！"
+                cReMess = "用户对选中的记录没有删除权限！"
             Else
                 If nNotDel > 0 Then
-                    wCStr = "用户对有些记录没有删除权限，因此有 " & nNotDel.ToString & " 行记录没有被删除！"
+                    cReMess = "用户对有些记录没有删除权限，因此有 " & nNotDel.ToString & " 行记录没有被删除！"
                 End If
             End If
         End If
-        If wCStr <> "" Then
-            MessageBox.Show(wCStr, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        If cReMess <> "" Then
+            MessageBox.Show(cReMess, "提示", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
 
         ' Runs whether or not any row was deleted, including after a warning.
@@ -257,16 +256,16 @@ Public Class forDeleteFile
         ' enlarged so its controls still fit.
         If shaSysSizeLarge < 110 Then Exit Sub
 
-        Dim aSplitHeight As Integer
-        Dim bSplitHeight As Integer
-        Dim difyHeight As Integer
+        Dim nBottomHeight As Integer
+        Dim nNewDistance As Integer
+        Dim nPlusHeight As Integer
 
-        aSplitHeight = SpliDele.Height - SpliDele.SplitterDistance
+        nBottomHeight = SpliDele.Height - SpliDele.SplitterDistance
 
         ' 按系统尺寸比例修正控件大小
-        difyHeight = aSplitHeight * (shaSysSizeLarge / 100 - 1)
-        bSplitHeight = SpliDele.SplitterDistance - difyHeight
-        SpliDele.SplitterDistance = bSplitHeight
+        nPlusHeight = nBottomHeight * (shaSysSizeLarge / 100 - 1)
+        nNewDistance = SpliDele.SplitterDistance - nPlusHeight
+        SpliDele.SplitterDistance = nNewDistance
 
         ' The splitter move changes the panel widths, so the text boxes are realigned to the right
         ' edge again.
