@@ -46,7 +46,7 @@ Public Class forFlMult
             labNote.Text = cNote
         End If
 
-        Dim cx As String()             '窗体的尺寸
+        Dim aSize As String()             '窗体的尺寸
         Dim mnFontSize As Single
         ' The tree font is never smaller than 10. For example, a setting of 9 gives 10.
         If claPubunit.cjFontSize < 10 Then
@@ -59,8 +59,8 @@ Public Class forFlMult
         FlTreeMult.z_New(oWj2View, CInt(claPubuni2.nFlExpand), cWjfl_jh, nFlag)
 
         '窗体大小：
-        cx = claPriPara.z_GetFlMult                           '返回大小
-        If claPriPara.z_GetFormSize(cx, zn_Width, zn_Height) Then                   '设置窗体大小
+        aSize = claPriPara.z_GetFlMult                           '返回大小
+        If claPriPara.z_GetFormSize(aSize, zn_Width, zn_Height) Then                   '设置窗体大小
             Me.Width = zn_Width
             Me.Height = zn_Height
         Else
@@ -99,13 +99,13 @@ Public Class forFlMult
         ' The size is written back only when it differs from the restored or first measured size,
         ' so an unresized dialog stores nothing.
         If zn_Width <> Me.Width OrElse zn_Height <> Me.Height Then
-            Dim cx(1) As String                    '窗体的尺寸
-            cx(0) = Me.Width.ToString()            '宽度
-            cx(1) = Me.Height.ToString()           '高度
-            claPriPara.z_PutFlMult(cx)             '寄存宽度、高度
+            Dim aSize(1) As String                    '窗体的尺寸
+            aSize(0) = Me.Width.ToString()            '宽度
+            aSize(1) = Me.Height.ToString()           '高度
+            claPriPara.z_PutFlMult(aSize)             '寄存宽度、高度
         End If
     End Sub
-    Private Sub forFlEdit_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
+    Private Sub forFlMult_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         System.Windows.Forms.Help.ShowHelp(Me, "SlwlHelp.chm", HelpNavigator.TopicId, "13")
     End Sub
     Private Sub forFlMult_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

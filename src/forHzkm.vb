@@ -15,19 +15,19 @@ Public Class forHzkm
 
             ' aXk_Bmc is read by the same index, so it must be at least as long as aXk_Bxm.
             For s_i As Integer = 0 To aXk_Bxm.Length - 1
-                Dim cCheckBox As New dllLihe_cj.cjCheckBox
+                Dim oCheckBox As New dllLihe_cj.cjCheckBox
 
-                cCheckBox.AutoSize = True
-                cCheckBox.Text = aXk_Bxm(s_i)
-                SpliForm.Panel1.Controls.Add(cCheckBox)
-                cCheckBox.Left = 20
+                oCheckBox.AutoSize = True
+                oCheckBox.Text = aXk_Bxm(s_i)
+                SpliForm.Panel1.Controls.Add(oCheckBox)
+                oCheckBox.Left = 20
                 ' Rows are 22 pixels apart, so the third box sits at 12 + 22 * 2 = 56.
-                cCheckBox.Top = 12 + 22 * s_i
+                oCheckBox.Top = 12 + 22 * s_i
 
                 If Not aHzkmBmc Is Nothing AndAlso aHzkmBmc.Length > 0 Then
                     ' Matches by code, not by the shown name.
                     If Array.IndexOf(aHzkmBmc, aXk_Bmc(s_i)) >= 0 Then
-                        cCheckBox.Checked = True
+                        oCheckBox.Checked = True
                     End If
                 End If
 
@@ -52,10 +52,10 @@ Public Class forHzkm
         Dim nHzked_Index As Integer = -1
 
         ' The checkbox position picks the code, so box order must match za_Bmc order.
-        For Each cControll As Control In SpliForm.Panel1.Controls
-            If cControll.GetType.ToString = GetType(dllLihe_cj.cjCheckBox).ToString Then
+        For Each oControl As Control In SpliForm.Panel1.Controls
+            If oControl.GetType.ToString = GetType(dllLihe_cj.cjCheckBox).ToString Then
                 nCheck_Index = nCheck_Index + 1
-                If CType(cControll, dllLihe_cj.cjCheckBox).Checked Then
+                If CType(oControl, dllLihe_cj.cjCheckBox).Checked Then
                     nHzked_Index = nHzked_Index + 1
                     ReDim Preserve aHzkmBmc(nHzked_Index)
 

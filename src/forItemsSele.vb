@@ -49,26 +49,26 @@ Public Class forItemsSele
         If Not aItems_mc Is Nothing AndAlso aItems_mc.Length > 0 Then
             ' Runs one step past the last item to make room for the remarks box.
             For s_i As Integer = 0 To aItems_mc.Length
-                Dim cCheckBox As New dllLihe_cj.cjCheckBox
-                cCheckBox.AutoSize = True
-                cCheckBox.Left = nleft
+                Dim oCheckBox As New dllLihe_cj.cjCheckBox
+                oCheckBox.AutoSize = True
+                oCheckBox.Left = nleft
                 ncheckTop = ncheckTop + 22
-                cCheckBox.Top = ncheckTop
+                oCheckBox.Top = ncheckTop
 
                 If s_i <= aItems_mc.Length - 1 Then
-                    SpliForm.Panel1.Controls.Add(cCheckBox)
-                    cCheckBox.Text = aItems_mc(s_i)
-                    cCheckBox.Checked = aItemsSele(s_i)
+                    SpliForm.Panel1.Controls.Add(oCheckBox)
+                    oCheckBox.Text = aItems_mc(s_i)
+                    oCheckBox.Checked = aItemsSele(s_i)
                 ElseIf nPingyu >= 0 Then
-                    SpliForm.Panel1.Controls.Add(cCheckBox)
-                    cCheckBox.Text = "评语"
+                    SpliForm.Panel1.Controls.Add(oCheckBox)
+                    oCheckBox.Text = "评语"
                     If nPingyu = 0 Then
-                        cCheckBox.Checked = False
+                        oCheckBox.Checked = False
                     Else
-                        cCheckBox.Checked = True
+                        oCheckBox.Checked = True
                     End If
                     ' The name lets z_GePingyuSele find this box by key.
-                    cCheckBox.Name = conPingyu_Mc
+                    oCheckBox.Name = conPingyu_Mc
                 End If
 
             Next
@@ -86,45 +86,45 @@ Public Class forItemsSele
         If aItems_mc Is Nothing OrElse aItems_mc.Length < cnXs_Len Then Exit Sub
         Dim ngrp_top As Integer
         Dim ngrp_left As Integer
-        Dim cPanel As New dllLihe_cj.cjPanel
-        SpliForm.Panel1.Controls.Add(cPanel)
-        cPanel.Left = 17
-        cPanel.Top = 12
+        Dim oPanel As New dllLihe_cj.cjPanel
+        SpliForm.Panel1.Controls.Add(oPanel)
+        oPanel.Left = 17
+        oPanel.Top = 12
 
         ngrp_left = 0
         For s_i As Integer = 0 To cnXs_Len - 1
-            Dim cRadioButton As New dllLihe_cj.cjRadioButton
-            cRadioButton.AutoSize = True
-            cRadioButton.Text = aItems_mc(s_i)
-            cPanel.Controls.Add(cRadioButton)
-            cRadioButton.Left = 3
-            cRadioButton.Top = 3 + 22 * s_i
-            cRadioButton.Checked = aItemsSele(s_i)
-            If ngrp_left < cRadioButton.Left + cRadioButton.Width Then
-                ngrp_left = cRadioButton.Left + cRadioButton.Width
+            Dim oRadioButton As New dllLihe_cj.cjRadioButton
+            oRadioButton.AutoSize = True
+            oRadioButton.Text = aItems_mc(s_i)
+            oPanel.Controls.Add(oRadioButton)
+            oRadioButton.Left = 3
+            oRadioButton.Top = 3 + 22 * s_i
+            oRadioButton.Checked = aItemsSele(s_i)
+            If ngrp_left < oRadioButton.Left + oRadioButton.Width Then
+                ngrp_left = oRadioButton.Left + oRadioButton.Width
             End If
         Next
         ' Width is the widest right edge plus 6; height is 3 + 22 * 2 = 47, so the first checkbox
         ' sits at 12 + 47 + 12 = 71.
-        cPanel.Width = ngrp_left + 6
-        cPanel.Height = 3 + 22 * cnXs_Len
-        ngrp_top = cPanel.Top + cPanel.Height
+        oPanel.Width = ngrp_left + 6
+        oPanel.Height = 3 + 22 * cnXs_Len
+        ngrp_top = oPanel.Top + oPanel.Height
 
         If Not aItems_mc Is Nothing AndAlso aItems_mc.Length > cnXs_Len Then
             For s_i As Integer = cnXs_Len To aItems_mc.Length - 1
-                Dim cCheckBox As New dllLihe_cj.cjCheckBox
-                cCheckBox.AutoSize = True
-                cCheckBox.Text = aItems_mc(s_i)
-                SpliForm.Panel1.Controls.Add(cCheckBox)
-                cCheckBox.Left = 20
-                cCheckBox.Top = ngrp_top + 12 + 22 * (s_i - cnXs_Len)
-                cCheckBox.Checked = aItemsSele(s_i)
+                Dim oCheckBox As New dllLihe_cj.cjCheckBox
+                oCheckBox.AutoSize = True
+                oCheckBox.Text = aItems_mc(s_i)
+                SpliForm.Panel1.Controls.Add(oCheckBox)
+                oCheckBox.Left = 20
+                oCheckBox.Top = ngrp_top + 12 + 22 * (s_i - cnXs_Len)
+                oCheckBox.Checked = aItemsSele(s_i)
             Next
         End If
 
     End Sub
 
-    Private Sub forTjSele_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub forItemsSele_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub butConfirm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butConfirm.Click
@@ -135,27 +135,27 @@ Public Class forItemsSele
     ''' Results follow control order: the two panel choices first, then each checkbox.
     ''' </summary>
     Public Function z_GetItemsSele_arr() As Boolean()
-        Dim n_item_I As Integer = -1
+        Dim nItem As Integer = -1
         Dim aItemsSele() As Boolean = Nothing
-        For Each cControll As Control In SpliForm.Panel1.Controls
+        For Each oControl As Control In SpliForm.Panel1.Controls
             ' Exact type names are compared, so controls derived from these types are not counted.
-            If cControll.GetType.ToString = GetType(dllLihe_cj.cjPanel).ToString Then
-                Dim cPanel As dllLihe_cj.cjPanel = CType(cControll, dllLihe_cj.cjPanel)
-                For Each cControll2 As Control In cPanel.Controls
-                    If cControll2.GetType.ToString = GetType(dllLihe_cj.cjRadioButton).ToString Then
-                        n_item_I = n_item_I + 1
-                        ReDim Preserve aItemsSele(n_item_I)
-                        aItemsSele(n_item_I) = CType(cControll2, dllLihe_cj.cjRadioButton).Checked
+            If oControl.GetType.ToString = GetType(dllLihe_cj.cjPanel).ToString Then
+                Dim oPanel As dllLihe_cj.cjPanel = CType(oControl, dllLihe_cj.cjPanel)
+                For Each oControl2 As Control In oPanel.Controls
+                    If oControl2.GetType.ToString = GetType(dllLihe_cj.cjRadioButton).ToString Then
+                        nItem = nItem + 1
+                        ReDim Preserve aItemsSele(nItem)
+                        aItemsSele(nItem) = CType(oControl2, dllLihe_cj.cjRadioButton).Checked
                     End If
                 Next
-            ElseIf cControll.GetType.ToString = GetType(dllLihe_cj.cjCheckBox).ToString Then
-                n_item_I = n_item_I + 1
-                ReDim Preserve aItemsSele(n_item_I)
-                aItemsSele(n_item_I) = CType(cControll, dllLihe_cj.cjCheckBox).Checked
+            ElseIf oControl.GetType.ToString = GetType(dllLihe_cj.cjCheckBox).ToString Then
+                nItem = nItem + 1
+                ReDim Preserve aItemsSele(nItem)
+                aItemsSele(nItem) = CType(oControl, dllLihe_cj.cjCheckBox).Checked
             End If
 
             ' Stops once zn_ItemCount values are read, so the remarks box added last is left out.
-            If n_item_I = zn_ItemCount - 1 Then
+            If nItem = zn_ItemCount - 1 Then
                 Exit For
             End If
         Next
@@ -166,10 +166,10 @@ Public Class forItemsSele
     ''' Returns False when there is no remarks box.
     ''' </summary>
     Public Function z_GePingyuSele() As Boolean
-        Dim cControl As Control = SpliForm.Panel1.Controls(conPingyu_Mc)
+        Dim oControl As Control = SpliForm.Panel1.Controls(conPingyu_Mc)
         Try
-            If Not cControl Is Nothing AndAlso cControl.GetType.ToString = GetType(dllLihe_cj.cjCheckBox).ToString Then
-                Return CType(cControl, dllLihe_cj.cjCheckBox).Checked
+            If Not oControl Is Nothing AndAlso oControl.GetType.ToString = GetType(dllLihe_cj.cjCheckBox).ToString Then
+                Return CType(oControl, dllLihe_cj.cjCheckBox).Checked
             Else
                 Return False
             End If

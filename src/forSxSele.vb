@@ -34,8 +34,8 @@ Public Class forSxSele
     Private Function z_ChecWj1_I81() As Boolean
         Dim bCheckWj1_I81 As Boolean = False
         ' If the view has no WJ1_I81 row, the check passes.
-        Dim cDRV As DataRowView = claDatumBusi.GetRowView(zo_Wj1bView, "sx_zd", "WJ1_I81")
-        If Not cDRV Is Nothing Then
+        Dim oWj1bRowV As DataRowView = claDatumBusi.GetRowView(zo_Wj1bView, "sx_zd", "WJ1_I81")
+        If Not oWj1bRowV Is Nothing Then
             Dim aZdmc() As String = CjCheckGrid1.z_CheckedZdmc()
             If Not aZdmc Is Nothing AndAlso aZdmc.Length > 0 Then
                 For s_i As Integer = 0 To aZdmc.Length - 1
@@ -52,7 +52,7 @@ Public Class forSxSele
 
         If Not bCheckWj1_I81 Then
             ' The message shows the field's display name from sx_mc.
-            MessageBox.Show("必须选中‘" + cDRV.Item("sx_mc").trim + "’项", "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("必须选中‘" + oWj1bRowV.Item("sx_mc").trim + "’项", "提示", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
         Return bCheckWj1_I81
