@@ -116,7 +116,7 @@ Public Class forPackTable
     Private Function PackXxk_mdf(ByVal oWj8RowV As DataRowView) As Integer
         'mdf数据库整理
         '**********
-        Dim cLive As String, cBmc_dah As String
+        Dim cReStr As String, cBmc_dah As String
         Dim cTable As String
         Dim cSqls() As String
         Dim n As Integer
@@ -148,9 +148,9 @@ Public Class forPackTable
         n += 1 : cSqls(n) = "ALTER INDEX ALL ON YhzFwqx REORGANIZE"
         n += 1 : cSqls(n) = "ALTER INDEX ALL ON AccessLog REORGANIZE"
         n += 1 : cSqls(n) = "ALTER INDEX ALL ON XxkModiLog REORGANIZE"
-        cLive = claDatumBusi.ChangeTable(oWj8RowV, cSqls, dllLihe_cj.Enums.DatumOperDetail.测试Mssql)
+        cReStr = claDatumBusi.ChangeTable(oWj8RowV, cSqls, dllLihe_cj.Enums.DatumOperDetail.测试Mssql)
         ' A library whose rebuild failed is left out of the cleaned list.
-        If cLive <> "" Then nRe = 0
+        If cReStr <> "" Then nRe = 0
         Return nRe
     End Function
     Private Function PackXxk_sdf(ByVal cSjkFile As String, ByVal cPwd As String) As Integer
@@ -158,19 +158,19 @@ Public Class forPackTable
         '*************
         Dim n As Integer = 1
 
-        Dim cLjLive As String, cConn As String
-        cLjLive = claDatumBusi.LocaConnPara_jh(cSjkFile)
+        Dim cConnPara As String, cConn As String
+        cConnPara = claDatumBusi.LocaConnPara_jh(cSjkFile)
 
         ' The shared connection is closed if it points at this file, so the file is not held open
         ' while it is compacted.
         If zo_JLConnObj IsNot Nothing Then
-            If zo_JLConnObj.ConnectionString.IndexOf(cLjLive, StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+            If zo_JLConnObj.ConnectionString.IndexOf(cConnPara, StringComparison.CurrentCultureIgnoreCase) >= 0 Then
                 zo_JLConnObj.Close()
                 zo_JLConnObj = Nothing
             End If
         End If
 
-        cConn = dllLihe_cj.DatumDea_s.GetConnectStr(cLjLive, cPwd)
+        cConn = dllLihe_cj.DatumDea_s.GetConnectStr(cConnPara, cPwd)
 
         Try
             Using engine As New System.Data.SqlServerCe.SqlCeEngine(cConn)

@@ -39,17 +39,17 @@ Public Class forRegister
         Me.butConnectZc.Enabled = False
 
         Dim result As DialogResult
-        Dim fwr As New forRegistWeb(Me.texSbm.Text.Trim)
-        result = fwr.ShowDialog()
+        Dim oForRegistWeb As New forRegistWeb(Me.texSbm.Text.Trim)
+        result = oForRegistWeb.ShowDialog()
         If result = Windows.Forms.DialogResult.OK Then
             ' A result starting with "--NO" is a failure, and the rest is the reason: "--NOxyz"
             ' shows "xyz".
-            If fwr.zc_ZcResult.StartsWith("--NO") Then
-                Dim msg As String = fwr.zc_ZcResult.Substring("--NO".Length)
+            If oForRegistWeb.zc_ZcResult.StartsWith("--NO") Then
+                Dim msg As String = oForRegistWeb.zc_ZcResult.Substring("--NO".Length)
                 MessageBox.Show(msg, "提示", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             Else
                 Dim strZc As String
-                strZc = fwr.zc_ZcResult
+                strZc = oForRegistWeb.zc_ZcResult
                 Me.texZchm.Text = strZc
                 If z_Zc(strZc) Then
                     Me.Close()
