@@ -16,7 +16,7 @@ Public Module modCheckUpdate
         Using oWeb As New Net.WebClient
             oWeb.Encoding = Text.Encoding.UTF8
             Try
-                aLines = oWeb.DownloadString(cSite & "version.txt").Split(New Char() {ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
+                aLines = oWeb.DownloadString(cSite & "version.txt").Split(New Char() {ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
             Catch ex As Net.WebException
                 Return "无法连接升级网站 " & cSite & "，请检查网络后再试。" & vbCrLf & ex.Message
             End Try
